@@ -21,6 +21,11 @@ Partial Public Class Form2
 
     End Sub
 
+    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Label4.Text = Form1.TextBox1.Text
+        Label14.Text = Form1.TextBox3.Text
+    End Sub
+
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Label1.Text = Date.Now
         ' The key state is polled on every tick, so Escape or a right click is caught even when a

@@ -8,7 +8,7 @@ Partial Public Class Form2
     ''' Paint handler that draws the fixed runway outline and reads config.ini on each paint. It
     ''' then draws one of two mirrored layouts with the computed headings, times and distances.
     ''' </summary>
-    Private Sub Form1_Paint2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Form1_Paint2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Any failing statement is skipped and the next one runs. A missing config.ini, a short
         ' file or unparsable text leaves later values at zero or Nothing, and the screen is drawn
         ' partly instead of raising an error.

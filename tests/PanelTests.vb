@@ -1,0 +1,171 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The program's jobs, driven through Form1, Form2 and Form4 as the program joins them. Runs under
+' an X display (xvfb-run), with xdotool for real key presses and clicks, and a printer (stubs/printer.sh).
+Public Class PanelTests
+    Implements IDisposable
+
+    Public Sub New()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        App.Forms.Form4.Dispose()
+        App.Forms.Form2.Dispose()
+        App.Forms.Form1.Dispose()
+    End Sub
+
+    Private Shared Sub Pump(ByVal seconds As Double)
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Private Shared Sub XDoTool(ByVal args As String)
+        Using tool As Process = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False})
+            Do Until tool.HasExited
+                Pump(0.05)
+            Loop
+        End Using
+    End Sub
+
+    ' Fills Form1's inputs as a user does and presses its button, which opens the panel.
+    Private Shared Function OpenPanel(ByVal course As Integer, ByVal heading As String, ByVal windFrom As String,
+                                      ByVal windSpeed As String, ByVal temperature As String,
+                                      Optional ByVal points As Boolean = False) As Form2
+        With App.Forms.Form1
+            .Show()
+            .RadioButton1.Checked = (course = 1)
+            .RadioButton2.Checked = (course = 2)
+            .TextBox1.Text = heading
+            .TextBox2.Text = windFrom
+            .TextBox3.Text = windSpeed
+            .TextBox6.Text = temperature
+            .CheckBox1.Checked = points
+            .Button1.PerformClick()
+        End With
+        Pump(1.5)
+        Return App.Forms.Form2
+    End Function
+
+    Private Class Start
+        Inherits App.MyApplication
+        Public Function CreatedMainForm() As Form
+            OnCreateMainForm()
+            Return MainForm
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub StartMakesForm1TheMainFormAndShowsTodaysSunTimes()
+        Dim mainForm As Form = New Start().CreatedMainForm()
+        Assert.IsType(Of Form1)(mainForm)
+        mainForm.Show()
+        Pump(0.5)
+        With App.Forms.Form1
+            For Each shown As String In {.Label7.Text, .Label9.Text, .Label11.Text, .Label13.Text}
+                Assert.Matches("^\d\d:\d\d$", shown)
+            Next
+        End With
+    End Sub
+
+    ' Label4, 14, 29 are the copied inputs; then 31, 8, 41, 48, 50, 57, 59 as the paint computes them.
+    <Theory>
+    <InlineData(1, "90", "120", "36", "25", "90 36 25 90 93 -3 5720 3.9 23° 90°")>
+    <InlineData(2, "90", "300", "36", "-15", "90 36 -15 90 87 3 5800 4.3 18° 90°")>
+    Public Sub PanelComputesItsLabelsFromConfigAndForm1(ByVal course As Integer, ByVal heading As String,
+            ByVal windFrom As String, ByVal windSpeed As String, ByVal temperature As String, ByVal expected As String)
+        With OpenPanel(course, heading, windFrom, windSpeed, temperature)
+            Assert.True(.Visible)
+            Assert.False(App.Forms.Form1.Visible)
+            Assert.Equal(expected, String.Join(" ", .Label4.Text, .Label14.Text, .Label29.Text, .Label31.Text,
+                .Label8.Text, .Label41.Text, .Label48.Text, .Label50.Text, .Label57.Text, .Label59.Text))
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ReferencePointsAreDrawnOnlyWhenTicked()
+        For Each points As Boolean In {False, True}
+            Dim panel As Form2 = OpenPanel(2, "90", "120", "36", "25", points)
+            Dim screen As New Bitmap(1, 1)
+            Using g As Graphics = Graphics.FromImage(screen)
+                g.CopyFromScreen(panel.PointToScreen(New Point(412, 255)), Point.Empty, New Size(1, 1))
+            End Using
+            Assert.Equal(points, screen.GetPixel(0, 0).ToArgb() = Color.SteelBlue.ToArgb())
+            panel.Close()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ClockShowsTheTimeAndAdvances()
+        Dim panel As Form2 = OpenPanel(1, "90", "120", "36", "25")
+        Dim first As Date = CDate(panel.Label1.Text)
+        Pump(1.2)
+        Assert.InRange(CDate(panel.Label1.Text), first.AddSeconds(1), Now)
+    End Sub
+
+    <Fact>
+    Public Sub EscapeOrRightClickLeavesThePanel()
+        For Each press As String In {"keydown Escape sleep 0.2 keyup Escape", "mousedown 3 sleep 0.2 mouseup 3"}
+            Dim panel As Form2 = OpenPanel(1, "90", "120", "36", "25")
+            XDoTool(press)
+            Pump(0.5)
+            Assert.True(panel.IsDisposed)
+            Assert.True(App.Forms.Form1.Visible)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ThumbnailShowsItsParkingPictureUntilClosed()
+        Dim panel As Form2 = OpenPanel(1, "90", "120", "36", "25")
+        Dim centre As Point = panel.PictureBox3.PointToScreen(New Point(40, 30))
+        XDoTool("mousemove " & centre.X & " " & centre.Y & " click 1")
+        Pump(1)
+        Assert.False(panel.Visible)
+        Assert.EndsWith("\Picture\3.jpg", CStr(panel.Pic1))
+        Assert.True(App.Forms.Form4.Visible)
+        Assert.Equal(New Size(640, 480), App.Forms.Form4.PictureBox1.Image.Size)
+        App.Forms.Form4.Close()
+        Pump(0.5)
+        Assert.True(panel.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub PrintButtonPreviewsTheCapturedPanelInLandscape()
+        Dim panel As Form2 = OpenPanel(1, "90", "120", "36", "25")
+        Dim landscape As Boolean
+        AddHandler panel.PrintDocument1.PrintPage, Sub(sender As Object, e As Printing.PrintPageEventArgs) landscape = e.PageSettings.Landscape
+        AddHandler panel.PrintPreviewDialog1.Shown, Sub()
+                                                         Pump(1)
+                                                         panel.PrintPreviewDialog1.Close()
+                                                     End Sub
+        panel.Button1.PerformClick()
+        Assert.True(landscape)
+        Dim capture As Bitmap = GetType(Form2).GetField("memoryImage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(panel)
+        Assert.Equal(Color.Black.ToArgb(), capture.GetPixel(712, 450).ToArgb())
+    End Sub
+
+    <Theory>
+    <InlineData(2026, 12, 15, 55.97, 37.41, "08:54 15:55 08:07 16:42", "")>
+    <InlineData(2026, 12, 15, 68.97, 33.08, "", "Полярная ночь.")>
+    <InlineData(2026, 6, 21, 68.97, 33.08, "", "Полярный день.")>
+    Public Sub MainSunGivesSunTimesOrTheirAbsence(ByVal year As Integer, ByVal month As Integer, ByVal day As Integer,
+            ByVal latitude As Double, ByVal longitude As Double, ByVal almanac As String, ByVal message As String)
+        Dim mesg(1) As String
+        Dim times(7) As Integer
+        MainSun(year, month, day, 12.0, 2, 1, longitude, latitude, mesg,
+                times(0), times(1), times(2), times(3), times(4), times(5), times(6), times(7))
+        If almanac = "" Then
+            Assert.Equal(-1, times(0))
+            Assert.Equal(message, mesg(0))
+        Else
+            Dim expected() As String = almanac.Split(" "c)
+            For i As Integer = 0 To 3
+                Dim minutes As Integer = times(2 * i) * 60 + times(2 * i + 1)
+                Assert.InRange(minutes - TimeSpan.Parse(expected(i)).TotalMinutes, -3, 3)
+            Next
+        End If
+    End Sub
+End Class
