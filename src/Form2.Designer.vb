@@ -148,7 +148,6 @@ Partial Class Form2
         'Timer1
         '
         Me.Timer1.Enabled = True
-        Me.Timer1.Interval = 50
         '
         'PictureBox1
         '

@@ -108,7 +108,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub EscapeOrRightClickLeavesThePanel()
-        For Each press As String In {"keydown Escape sleep 0.2 keyup Escape", "mousedown 3 sleep 0.2 mouseup 3"}
+        For Each press As String In {"key Escape", "click 3"}
             Dim panel As Form2 = OpenPanel(1, "90", "120", "36", "25")
             XDoTool(press)
             Pump(0.5)
