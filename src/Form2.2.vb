@@ -29,8 +29,9 @@ Partial Public Class Form2
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Label1.Text = Date.Now
         ' The key state is polled on every tick, so Escape or a right click is caught even when a
-        ' child control has focus. Any nonzero result from either call counts as pressed.
-        If CBool(GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.RButton)) Then
+        ' child control has focus. Any nonzero result from either call counts as pressed, but only
+        ' while the panel holds the focus, not while Form4 or another program has it.
+        If CBool(GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.RButton)) And ContainsFocus Then
             Me.Close()
             Form1.Show()
         End If
@@ -38,7 +39,7 @@ Partial Public Class Form2
 
     '*** Обработчики нажатий на эскизы ПАРКОВОЧНЫХ позиций ВС ***
 
-    Private Declare Function GetAsyncKeyState Lib "user32" (ByVal vKey As Long) As Integer
+    Private Declare Function GetAsyncKeyState Lib "user32" (ByVal vKey As Integer) As Integer
 
     Public Sub PictureBox1_Click(ByVal sender As Object, _
                                  ByVal e As System.EventArgs) _
@@ -141,6 +142,7 @@ Partial Public Class Form2
     Private Sub CaptureScreen()
         Dim myGraphics As Graphics = Me.CreateGraphics()
         Dim s As Size = Me.Size
+        If memoryImage IsNot Nothing Then memoryImage.Dispose()
         memoryImage = New Bitmap(s.Width, s.Height, myGraphics)
         Dim memoryGraphics As Graphics = Graphics.FromImage(memoryImage)
         Dim dc1 As IntPtr = myGraphics.GetHdc
@@ -149,11 +151,13 @@ Partial Public Class Form2
         ' Both device contexts must be released before either Graphics object is used again.
         myGraphics.ReleaseHdc(dc1)
         memoryGraphics.ReleaseHdc(dc2)
+        memoryGraphics.Dispose()
+        myGraphics.Dispose()
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         PrintDocument1.DocumentName = My.Application.Info.ProductName & _
-            String.Format(My.Application.Info.Version.Major, _
+            String.Format(" {0}.{1}.{2}.{3}", My.Application.Info.Version.Major, _
             My.Application.Info.Version.Minor, _
             My.Application.Info.Version.Build, _
             My.Application.Info.Version.Revision)
@@ -161,6 +165,7 @@ Partial Public Class Form2
         ' page's top-left corner.
         Dim mi As New Bitmap(memoryImage, 1024, 768)
         e.Graphics.DrawImage(mi, 0, 0)
+        mi.Dispose()
         PrintPreviewDialog1.ClientSize = New System.Drawing.Size(600, 500)
         PrintPreviewDialog1.Location = New Point(29, 29)
         PrintPreviewDialog1.MinimumSize = New Size(375, 250)

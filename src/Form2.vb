@@ -9,10 +9,9 @@ Partial Public Class Form2
     ''' then draws one of two mirrored layouts with the computed headings, times and distances.
     ''' </summary>
     Private Sub Form1_Paint2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        ' Any failing statement is skipped and the next one runs. A missing config.ini, a short
-        ' file or unparsable text leaves later values at zero or Nothing, and the screen is drawn
-        ' partly instead of raising an error.
-        On Error Resume Next
+        ' A failing statement (a missing config.ini, a short file, text that is not a number) stops
+        ' the drawing: the error is shown, the panel closes and Form1 comes back.
+        On Error GoTo PaintError
         Dim pencil As New Pen(Color.Black, 5)
         Dim pencil12 As New Pen(Color.Black, 3)
         Dim pencil2 As New Pen(Color.Black, 3)
@@ -151,16 +150,16 @@ Partial Public Class Form2
             bosCOSYM = (CType(Form1.TextBox2.Text, Double) - 360) - CType(Label4.Text, Integer) 'курс от северной части полуплоскости
             bosCOSYM = 180 - bosCOSYM
             Skx99 = L1 / m006
-            Skx99 = nexin * Tan((Skx99))
+            Skx99 = nexin * Atan((Skx99))
             If Math.Sign(bosCOSYM) = -1 Then
                 Skx99 = -Skx99
             Else
                 Skx99 = -Skx99
             End If
             XrQ1 = L2 / m002
-            XrQ1 = nexin * Tan((XrQ1))
+            XrQ1 = nexin * Atan((XrQ1))
             ty = L1 / m004
-            ty = nexin * Tan((ty))
+            ty = nexin * Atan((ty))
             ' In this half XrQ1 is positive when prizn1 is True; the other branch uses the reverse
             ' sign.
             If CType(prizn1, Boolean) Then
@@ -171,7 +170,7 @@ Partial Public Class Form2
             ' U3 always ends with the sign opposite to XrQ1 (negated when XrQ1 is zero or
             ' positive).
             U3 = Math.Abs(L2) / m005
-            U3 = nexin * Tan((U3))
+            U3 = nexin * Atan((U3))
             If Math.Sign(XrQ1) = -1 Then
                 U3 = U3
             Else
@@ -196,23 +195,23 @@ Partial Public Class Form2
             End If
         Else
             Skx99 = L1 / m006
-            Skx99 = nexin * Tan((Skx99))
+            Skx99 = nexin * Atan((Skx99))
             If Math.Sign(psi) = -1 Then
                 Skx99 = -Skx99
             Else
                 Skx99 = -Skx99
             End If
             XrQ1 = L2 / m002
-            XrQ1 = nexin * Tan((XrQ1))
+            XrQ1 = nexin * Atan((XrQ1))
             ty = L1 / m004
-            ty = nexin * Tan((ty))
+            ty = nexin * Atan((ty))
             If CType(prizn1, Boolean) Then
                 XrQ1 = -Math.Abs(XrQ1)
             Else
                 XrQ1 = Math.Abs(XrQ1)
             End If
             U3 = Math.Abs(L2) / m005
-            U3 = nexin * Tan((U3))
+            U3 = nexin * Atan((U3))
             If Math.Sign(XrQ1) = -1 Then
                 U3 = U3
             Else
@@ -248,7 +247,7 @@ Partial Public Class Form2
             K = file(2) - file(3)
         End If
         Label57.Text = Ugol(CType(nexin * Atan(K / file(7)), Short)) & Chr(176)
-        Label59.Text = Math.Round(nexin * Atan(K * 1), 1) & Chr(176)
+        Label59.Text = Math.Round(nexin * Atan(K / file(7)), 1) & Chr(176)
         Dim razdelin_okoneptoIsh, razdelin_okongIsh As Object
         Dim razdelin_okonept As Object
         razdelin_okoneptoIsh = Split(file(39), ",")
@@ -529,7 +528,7 @@ Partial Public Class Form2
             e.Graphics.DrawLine(pencil, 527, 430, 462, 430)
             e.Graphics.DrawArc(pencil, 412, 430, 100, 100, -180, 90)
             graphicsObj.DrawString(Ugol(CType((Bsvet7 - XrQ1), Short)), drawFont, Brushes.Red, 532, 60)
-            graphicsObj.DrawString(Ugol(CType((Bsvet7 - XrQ1), Short)), drawFont, Brushes.Red, 532, 410)
+            graphicsObj.DrawString(Ugol(CType((Bsvet5 + XrQ1), Short)), drawFont, Brushes.Red, 532, 410)
             'графики 1 линия ОК
             Dim H1, Sh1 As Integer
             H1 = CType((file(7) - z4) / m003, Integer)
@@ -618,9 +617,14 @@ Partial Public Class Form2
             myPath.Transform(myMatrix)
             e.Graphics.DrawPath(myPen2, myPath)
         End If
-        ' graphicsObj came from CreateGraphics in this method, so it is disposed at the end of
-        ' every paint.
+        ' graphicsObj came from CreateGraphics in this method, so it is disposed at the end of a
+        ' paint that draws to the end.
         graphicsObj.ResetTransform()
         graphicsObj.Dispose()
+        Exit Sub
+PaintError:
+        Me.Close()
+        Form1.Show()
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 End Class

@@ -88,12 +88,12 @@ Module Module1
         'Корректировка летнего даения
         CorrectionDay(Year, DayL, DayZ)
         '3-час
-        TT = Time24(2 + dTime)
-        ' The summer window opens at 02:00 local on DayL of March. Time24 wraps the hour but
-        ' leaves the date unchanged.
+        TT = 2 + dTime
+        ' The summer window opens at 02:00 local on DayL of March. TT is not wrapped, so a UT
+        ' hour before 0 falls on the previous day.
         MDL = MJdata(Year, 3, DayL, 0.0) + TT / 24
         '3-час
-        TT = Time24(3 + dTime)
+        TT = 3 + dTime
         ' The summer window closes at 03:00 local on DayZ of October.
         MDZ = MJdata(Year, 10, DayZ, 0.0) + TT / 24
         ' Inside the summer window UT is one hour earlier for the same clock time, so dTime drops
@@ -126,7 +126,7 @@ Module Module1
         'Номер дня в неделе 
         DD = Int((Last / 7 - Int(Last / 7)) * 7 + 0.5)
         If (JD_Last - JD_1 < 0) Then
-            DD = 7 - DD
+            DD = (7 - DD) Mod 7
         End If
 
         DayL = 31 - DD
@@ -138,7 +138,7 @@ Module Module1
         'Номер дня в неделе 
         DD = Int((Last / 7 - Int(Last / 7)) * 7 + 0.5)
         If (JD_Last - JD_1 < 0) Then
-            DD = 7 - DD
+            DD = (7 - DD) Mod 7
         End If
 
         DayZ = 31 - DD
@@ -183,7 +183,7 @@ Module Module1
         If (DecSun(0) <= (-90 + Latitude - 0.85)) Then
             mesg(0) = "Полярная ночь."
             TimeRise = -1 ' Нет восхода
-            TimeRise = -1
+            If (DecSun(0) <= (-90 + Latitude + SumH)) Then BeginSum = -1 ' Нет сумерек
         End If
 
         ' Twilight lasts all night when the lowest altitude stays above -6 degrees. For example,
@@ -200,7 +200,7 @@ Module Module1
         'Часовой угол Солнца на 0 часов по UT 
         SunDeg = SideralTime - RaSun(0)
         'Вычесление зенитного расстояния 
-        Incline = Math.Sin(Latitude_rad) * Math.Sin(Deg_Rad(DecS)) + Math.Cos(Latitude_rad) * Math.Cos(Deg_Rad(Dec_rad)) * Math.Cos(Deg_Rad(SunDeg))
+        Incline = Math.Sin(Latitude_rad) * Math.Sin(Dec_rad) + Math.Cos(Latitude_rad) * Math.Cos(Dec_rad) * Math.Cos(Deg_Rad(SunDeg))
         h0 = 90.0 - Rad_Deg(Math.Acos(Incline))
         'Множество значений зенитных расстояний ч = 0 до Hour = 23 включая промежуточные часы
         NumberHour = 4 'Количество частей

@@ -58,7 +58,7 @@ static void NotePresses(KeyCode escape)
     }
 }
 
-int GetAsyncKeyState(long long vKey)
+int GetAsyncKeyState(int vKey)
 {
     char keys[32];
     Window root, child;
