@@ -50,12 +50,19 @@ Public Class PanelTests
         Return App.Forms.Form2
     End Function
 
-    ' The red heading drawn at (x, y) on the panel, as a mask of its red pixels.
-    Private Shared Function RedMask(ByVal panel As Form, ByVal x As Integer, ByVal y As Integer) As Boolean()
-        Dim shot As New Bitmap(70, 40)
+    ' What the screen shows of the panel from (x, y), width by height.
+    Private Shared Function PanelShot(ByVal panel As Form, ByVal x As Integer, ByVal y As Integer,
+                                      ByVal width As Integer, ByVal height As Integer) As Bitmap
+        Dim shot As New Bitmap(width, height)
         Using g As Graphics = Graphics.FromImage(shot)
             g.CopyFromScreen(panel.PointToScreen(New Point(x, y)), Point.Empty, shot.Size)
         End Using
+        Return shot
+    End Function
+
+    ' The red heading drawn at (x, y) on the panel, as a mask of its red pixels.
+    Private Shared Function RedMask(ByVal panel As Form, ByVal x As Integer, ByVal y As Integer) As Boolean()
+        Dim shot As Bitmap = PanelShot(panel, x, y, 70, 40)
         Return Enumerable.Range(0, 70 * 40).Select(Function(i) shot.GetPixel(i Mod 70, i \ 70)) _
             .Select(Function(c) c.R > 200 AndAlso c.G < 100).ToArray()
     End Function
@@ -128,11 +135,7 @@ Public Class PanelTests
     Public Sub ReferencePointsAreDrawnOnlyWhenTicked()
         For Each points As Boolean In {False, True}
             Dim panel As Form2 = OpenPanel(2, "90", "120", "36", "25", points)
-            Dim screen As New Bitmap(1, 1)
-            Using g As Graphics = Graphics.FromImage(screen)
-                g.CopyFromScreen(panel.PointToScreen(New Point(412, 255)), Point.Empty, New Size(1, 1))
-            End Using
-            Assert.Equal(points, screen.GetPixel(0, 0).ToArgb() = Color.SteelBlue.ToArgb())
+            Assert.Equal(points, PanelShot(panel, 412, 255, 1, 1).GetPixel(0, 0).ToArgb() = Color.SteelBlue.ToArgb())
             panel.Close()
         Next
     End Sub
