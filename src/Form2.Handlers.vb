@@ -1,4 +1,4 @@
-Imports System.Drawing.Printing.Printdocument
+Imports System.Drawing.Printing.PrintDocument
 Imports System
 Imports System.Drawing
 Imports System.Windows.Forms
