@@ -11,10 +11,10 @@ Module Module1
                        ByRef TimeRise_h As Integer, ByRef TimeRise_m As Integer, ByRef TimeSet_h As Integer, ByRef TimeSet_m As Integer,
                        ByRef BeginSum_h As Integer, ByRef BeginSum_m As Integer, ByRef EndSum_h As Integer, ByRef EndSum_m As Integer)
         'Время восхода Солнца и начала сумерек 
-        Dim TimeRise, BeginSum, dTime, EndSum, D, UT, MD As Double
+        Dim TimeRise, TimeSet, dTime, EndSum, BeginSum, UT, MD As Double
         'Прямые восхождения и склонения Солнца 
         'Вектор положения Солнца на 0 и 24 часа 
-        Dim sun(1), Dec(1) As Double
+        Dim Ra(1), Dec(1) As Double
         Dim STime As Double ' Звездное время на восхождение
         Dim sun0(2), sun1(2) As Double  'Координаты Солнца м абс
 
@@ -22,30 +22,28 @@ Module Module1
         'Модифицированная юлианская дата
         MD = Int(UT)
         ' Звездное время T0 - на восход 
-        STime = JD_Sideral_Grinvich(MD) + Longitude
+        STime = SideralTime_Grinvich(MD) + Longitude
         SunPoz(MD, sun0)   'Вычисление положения Солнца 
-        Angles_from_Vector(sun0, sun(0), Dec(0)) 'Расчет  координат Солнца
+        Angles_from_Vector(sun0, Ra(0), Dec(0)) 'Расчет  координат Солнца
 
         ' Seconds are written here and then dropped; only hours and minutes are returned.
         Dim m As Single
         SunPoz(MD + 1, sun1)   'Вычисление положения Солнца 
-        Angles_from_Vector(sun1, sun(1), Dec(1)) 'Расчет  координат Солнца
+        Angles_from_Vector(sun1, Ra(1), Dec(1)) 'Расчет  координат Солнца
 
-        ' The arguments line up by position, so BeginSum here receives SunRise's TimeSet (sunset)
-        ' and D receives its BeginSum (twilight start).
-        SunRise(Latitude, sun, Dec, STime, dTime, mesg, TimeRise, BeginSum, D, EndSum)
+        SunRise(Latitude, Ra, Dec, STime, dTime, mesg, TimeRise, TimeSet, BeginSum, EndSum)
 
         If (TimeRise <> -1) Then
             Hour_hm(TimeRise, TimeRise_h, TimeRise_m, m)
-            Hour_hm(BeginSum, TimeSet_h, TimeSet_m, m)
+            Hour_hm(TimeSet, TimeSet_h, TimeSet_m, m)
         Else
             ' Only the hour is marked -1. Callers test TimeRise_h before reading the sunrise and
             ' sunset fields.
             TimeRise_h = -1
         End If
 
-        If (D <> -1) Then
-            Hour_hm(D, BeginSum_h, BeginSum_m, m)
+        If (BeginSum <> -1) Then
+            Hour_hm(BeginSum, BeginSum_h, BeginSum_m, m)
             Hour_hm(EndSum, EndSum_h, EndSum_m, m)
         Else
             ' Callers test BeginSum_h for -1 before reading the twilight fields.
@@ -158,7 +156,7 @@ Module Module1
                         ByRef mesg() As String, ByRef TimeRise As Double,
                         ByRef TimeSet As Double, ByRef BeginSum As Double,
                         ByRef EndSum As Double)
-        Dim TT, RaS, DecS, Dec24, SunDeg, SunDeg24, Incline, Shift, h0, h0Refr As Double
+        Dim h0Prev, RaS, DecS, Dec24, SunDeg, SunDeg24, Incline, Shift, h0, h0Refr As Double
         Dim Latitude_rad, Dec_rad, SideralCoeff As Double
         Dim Number, NumberHour As Integer
         Dim Refraction As Double = 0.85
@@ -172,7 +170,7 @@ Module Module1
         ' The Sun never sets here. For example, at latitude 70 this needs a declination of at
         ' least 19.15. The -1 values also turn off the rise, set and twilight-start branches in
         ' the loop.
-        If (DecSun(0) >= (90 - Latitude - 0.85)) Then
+        If (DecSun(0) >= (90 - Latitude - Refraction)) Then
             mesg(0) = "Полярный день."
             mesg(1) = " "
             TimeRise = -1 ' Нет восхода
@@ -180,7 +178,7 @@ Module Module1
             Exit Sub
         End If
 
-        If (DecSun(0) <= (-90 + Latitude - 0.85)) Then
+        If (DecSun(0) <= (-90 + Latitude - Refraction)) Then
             mesg(0) = "Полярная ночь."
             TimeRise = -1 ' Нет восхода
             If (DecSun(0) <= (-90 + Latitude + SumH)) Then BeginSum = -1 ' Нет сумерек
@@ -188,7 +186,7 @@ Module Module1
 
         ' Twilight lasts all night when the lowest altitude stays above -6 degrees. For example,
         ' at latitude 60 this needs a declination of at least 23.15.
-        If (DecSun(0) >= (90 - Latitude - 0.85 + SumH)) Then
+        If (DecSun(0) >= (90 - Latitude - Refraction + SumH)) Then
             mesg(1) = "Белая ночь"
             BeginSum = -1 ' Нет сумерек
             EndSum = -1 ' Нет сумерек
@@ -206,9 +204,9 @@ Module Module1
         NumberHour = 4 'Количество частей
         ' Number runs from 0 to 96 in quarter-hour steps, covering 0 h to 24 h UT inclusive.
         For Number = 0 To (23 * NumberHour + NumberHour)
-            ' TT keeps the previous sample's altitude, so a crossing is found between neighbouring
-            ' samples. At Number = 0 it takes the altitude computed before the loop.
-            TT = h0
+            ' h0Prev keeps the previous sample's altitude, so a crossing is found between
+            ' neighbouring samples. At Number = 0 it takes the altitude computed before the loop.
+            h0Prev = h0
             'Вычисление промежуточных времени, склонения и прямого восхождения 
             RaS = RaSun(0) + Number / NumberHour * Shift
             DecS = DecSun(0) + Number / NumberHour * Dec24
@@ -221,27 +219,27 @@ Module Module1
             'Поиск переходов нулевого значения зенитного расстояния 
             h0Refr = h0 + Refraction
             'Восход
-            If (TimeRise <> -1) And (TT < 0) And (h0 > 0) Then
+            If (TimeRise <> -1) And (h0Prev < 0) And (h0 > 0) Then
                 ' This interpolates linearly inside the 15-minute step to where altitude equals
-                ' -0.85 degrees. For example, with TT = -2, h0 = 1 and Number = 24, the result is
-                ' 6 - 1.85/3/4 ≈ 5.846 h, still before the dTime shift.
-                TimeRise = Number / NumberHour - h0Refr / (h0 - TT) / NumberHour
+                ' -0.85 degrees. For example, with h0Prev = -2, h0 = 1 and Number = 24, the result
+                ' is 6 - 1.85/3/4 ≈ 5.846 h, still before the dTime shift.
+                TimeRise = Number / NumberHour - h0Refr / (h0 - h0Prev) / NumberHour
             End If
             'Заход
-            If (TimeRise <> -1) And (TT > 0) And (h0 < 0) Then
-                TimeSet = Number / NumberHour - h0Refr / (h0 - TT) / NumberHour
+            If (TimeRise <> -1) And (h0Prev > 0) And (h0 < 0) Then
+                TimeSet = Number / NumberHour - h0Refr / (h0 - h0Prev) / NumberHour
             End If
             'Начало сумерек
-            If (BeginSum <> -1) And (TT <= SumH) And (h0 >= SumH) Then
-                ' (SumH - h0)/(h0 - TT) is zero or negative, so the crossing falls inside the
+            If (BeginSum <> -1) And (h0Prev <= SumH) And (h0 >= SumH) Then
+                ' (SumH - h0)/(h0 - h0Prev) is zero or negative, so the crossing falls inside the
                 ' current step. Only the last crossing found in the loop is kept.
                 BeginSum = Number / NumberHour _
-                           + (SumH - h0) / (h0 - TT) / NumberHour
+                           + (SumH - h0) / (h0 - h0Prev) / NumberHour
             End If
             'Конец сумерек
-            If (EndSum <> -1) And (TT >= SumH) And (h0 <= SumH) Then
+            If (EndSum <> -1) And (h0Prev >= SumH) And (h0 <= SumH) Then
                 EndSum = Number / NumberHour _
-                         + (SumH - h0) / (h0 - TT) / NumberHour
+                         + (SumH - h0) / (h0 - h0Prev) / NumberHour
             End If
         Next
         ' Subtracting dTime turns UT hours into local clock hours. For example, with dTime = -3,
@@ -263,7 +261,7 @@ Module Module1
 
     'Вычисление звездного времени на 0 часов Grinvich по UT 
     'в Модифицированных юлианских днях на 0 часов 
-    Private Function JD_Sideral_Grinvich(ByRef MD As Double) As Double
+    Private Function SideralTime_Grinvich(ByRef MD As Double) As Double
         Dim TT, SunCoff, UT, Lenght, JD As Double
         Dim MD1 As Double
 
@@ -281,23 +279,23 @@ Module Module1
         Do While (JD >= 360) ' Дельнейший перевод часового угла в радианы.
             JD = JD - 360
         Loop
-        JD_Sideral_Grinvich = JD
+        SideralTime_Grinvich = JD
     End Function
 
     'Вычисление Модифицированной юлианской даты на время TimeM 
     'при известных параметрах даты Year, Mon, Day 
     Private Function MJdata(ByRef Year As Integer, ByRef Mon As Integer, ByRef Day As Integer, ByRef UT As Double) As Double
-        Dim A, Jd0, JD As Double
+        Dim A, M, JD As Double
         Dim AD01 As Long
         ' Приведение к единому виду года, месяца и дня-- дата аргументации
         A = Year
-        Jd0 = Mon
+        M = Mon
         ' YYYYMMDD packed as one number so the date can be compared with 15821004 to pick the
         ' calendar rule.
-        JD = 10000 * A + 100 * Jd0 + Day
+        JD = 10000 * A + 100 * M + Day
         ' Вычисление М.Ю.Д. на начало суток - AD01
-        If (Jd0 <= 2) Then
-            Jd0 = Jd0 + 12
+        If (M <= 2) Then
+            M = M + 12
             A = A - 1
         End If
         ' Проверка на использование старого или нового стиля
@@ -306,7 +304,7 @@ Module Module1
         ' Окончательнын подсчет
         JD = 365 * A - 679004
         ' For 2000-01-01 this gives 50631 + 484 + 428 + 1 = 51544.
-        MJdata = JD + AD01 + (306001 * (Jd0 + 1)) \ 10000 + Day + UT / 24
+        MJdata = JD + AD01 + (306001 * (M + 1)) \ 10000 + Day + UT / 24
     End Function
 
     ' Вычисление положения солнца в геоцентрической экваториальной системе 
@@ -327,12 +325,12 @@ Module Module1
         T = (Int(MD) - 51544.5) / 36525    ' дата на 0 часов по UT относительно 2000 года в столетиях
         H = (MD - Int(MD)) * 24 ' Дробная часть MJD в часах 
         W = 357.528 + 35999.05 * T + 0.04107 * H 'Средняя аномалия 
-        T1 = mod2pi(W) 'Приведение к значениям меньше 2пи
+        T1 = Mod360(W) 'Приведение к значениям меньше 360
         R = 280.46 + 36000.772 * T + 0.04107 * H 'Средняя долгота 
         L = R + (1.915 - 0.0048 * T) * Math.Sin(Deg_Rad(T1)) + 0.02 * Math.Sin(2 * Deg_Rad(T1))
 
         'Истинная геоцентрическая длина Солнца 
-        R1 = mod2pi(L) 'Приведение к значениям меньше 2(пи)
+        R1 = Mod360(L) 'Приведение к значениям меньше 360
         Xeclp(0) = Math.Cos(Deg_Rad(R1))
         Xeclp(1) = Math.Sin(Deg_Rad(R1))
 
@@ -347,16 +345,15 @@ Module Module1
         sun(2) = Xeclp(1) * Math.Sin(Eeclp)
     End Sub
 
-    'Приведение величины x к промежутку от 0 до 2*pi 
-    Private Function mod2pi(ByRef X As Double) As Double
-        ' This works in degrees, reducing to [0, 360).
-        mod2pi = X
-        Do While (mod2pi < 0)
-            mod2pi = mod2pi + (360)
+    'Приведение величины x к промежутку от 0 до 360 
+    Private Function Mod360(ByRef X As Double) As Double
+        Mod360 = X
+        Do While (Mod360 < 0)
+            Mod360 = Mod360 + (360)
         Loop
 
-        Do While (mod2pi >= 360)
-            mod2pi = mod2pi - (360)
+        Do While (Mod360 >= 360)
+            Mod360 = Mod360 - (360)
         Loop
     End Function
     ' Перведение угла X величины из градусах в радианах
