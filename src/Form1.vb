@@ -8,8 +8,8 @@ Public Class Form1
         Dim file() As String
         Dim mesg(1) As String
         Dim rise_h, rise_m, set_h, set_m, begin_h, begin_m, end_h, end_m As Integer
-        Dir1 = My.Computer.FileSystem.CurrentDirectory & "\config.ini"
-        file = Split(My.Computer.FileSystem.ReadAllText(Dir1), vbNewLine)
+        ConfigPath = My.Computer.FileSystem.CurrentDirectory & "\config.ini"
+        file = Split(My.Computer.FileSystem.ReadAllText(ConfigPath), vbNewLine)
         MainSun(Today.Year, Today.Month, Today.Day, Now.TimeOfDay.TotalHours, CInt(file(44)), CByte(file(45)),
                 Val(file(43)), Val(file(42)), mesg, rise_h, rise_m, set_h, set_m, begin_h, begin_m, end_h, end_m)
         If rise_h = -1 Then

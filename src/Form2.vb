@@ -8,55 +8,55 @@ Partial Public Class Form2
     ''' Paint handler that draws the fixed runway outline and reads config.ini on each paint. It
     ''' then draws one of two mirrored layouts with the computed headings, times and distances.
     ''' </summary>
-    Private Sub Form1_Paint2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub Form2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' A failing statement (a missing config.ini, a short file, text that is not a number) stops
         ' the drawing: the error is shown, the panel closes and Form1 comes back.
         On Error GoTo PaintError
-        Dim pencil As New Pen(Color.Black, 5)
-        Dim pencil12 As New Pen(Color.Black, 3)
-        Dim pencil2 As New Pen(Color.Black, 3)
-        Dim pencil22 As New Pen(Color.Black, 3)
+        Dim patternPen As New Pen(Color.Black, 5)
+        Dim extensionPen As New Pen(Color.Black, 3)
+        Dim dimensionPen As New Pen(Color.Black, 3)
+        Dim pointerPen As New Pen(Color.Black, 3)
         Dim arrowCap, arrowCap2 As AdjustableArrowCap
         arrowCap = New AdjustableArrowCap(3, 12)
         arrowCap2 = New AdjustableArrowCap(3, 12)
-        pencil2.CustomStartCap = arrowCap
-        ' pencil22 gets only a start arrow, for pointers; pencil2 has arrows at both ends, for
-        ' dimension lines.
-        pencil22.CustomStartCap = arrowCap
-        pencil2.CustomEndCap = arrowCap2
+        dimensionPen.CustomStartCap = arrowCap
+        ' pointerPen gets only a start arrow, for pointers; dimensionPen has arrows at both ends,
+        ' for dimension lines.
+        pointerPen.CustomStartCap = arrowCap
+        dimensionPen.CustomEndCap = arrowCap2
         e.Graphics.RotateTransform(0)
-        e.Graphics.DrawLine(pencil, 412, 130, 412, 350) ' начало взлетки
-        e.Graphics.DrawLine(pencil, 412, 418, 412, 638)
-        e.Graphics.DrawLine(pencil, 712, 130, 712, 638)
+        e.Graphics.DrawLine(patternPen, 412, 130, 412, 350) ' начало взлетки
+        e.Graphics.DrawLine(patternPen, 412, 418, 412, 638)
+        e.Graphics.DrawLine(patternPen, 712, 130, 712, 638)
         ' The 100×100 bounding boxes give radius-50 quarter-circle corners that join the straight
         ' edges at x 412/712 and y 80/688.
-        e.Graphics.DrawArc(pencil, 412, 587, 100, 100, 90, 90)
-        e.Graphics.DrawArc(pencil, 612, 587, 100, 100, 0, 90)
-        e.Graphics.DrawArc(pencil, 412, 80, 100, 100, -180, 90)
-        e.Graphics.DrawArc(pencil, 612, 80, 100, 100, -90, 90)
-        e.Graphics.DrawLine(pencil, 462, 80, 527, 80)
-        e.Graphics.DrawLine(pencil, 597, 80, 662, 80)
-        e.Graphics.DrawLine(pencil, 662, 688, 597, 688)
-        e.Graphics.DrawLine(pencil, 527, 688, 462, 688)
+        e.Graphics.DrawArc(patternPen, 412, 587, 100, 100, 90, 90)
+        e.Graphics.DrawArc(patternPen, 612, 587, 100, 100, 0, 90)
+        e.Graphics.DrawArc(patternPen, 412, 80, 100, 100, -180, 90)
+        e.Graphics.DrawArc(patternPen, 612, 80, 100, 100, -90, 90)
+        e.Graphics.DrawLine(patternPen, 462, 80, 527, 80)
+        e.Graphics.DrawLine(patternPen, 597, 80, 662, 80)
+        e.Graphics.DrawLine(patternPen, 662, 688, 597, 688)
+        e.Graphics.DrawLine(patternPen, 527, 688, 462, 688)
         ' конец  взлетки
         Dim config As String ' читаем файл настроек в строку
         Dim file() As String
-        Dir1 = My.Computer.FileSystem.CurrentDirectory
-        Dir1 = Dir1 & "\config.ini"
-        Dim fileNameLine As StreamReader
-        fileNameLine = My.Computer.FileSystem.OpenTextFileReader(Dir1)
-        config = fileNameLine.ReadToEnd
+        ConfigPath = My.Computer.FileSystem.CurrentDirectory
+        ConfigPath = ConfigPath & "\config.ini"
+        Dim reader As StreamReader
+        reader = My.Computer.FileSystem.OpenTextFileReader(ConfigPath)
+        config = reader.ReadToEnd
         ' Settings are read by zero-based line index after splitting on CRLF. Inserting or
         ' removing a line in config.ini shifts every field used below, and a file with LF-only
         ' endings becomes a single element.
         file = Split(config, vbNewLine)
-        fileNameLine.Close()
-        Dim prizn1, prizn As String 'разворотная полоса 1-я пол. шнифтик =1, 2-я - шнифтик= 0
-        prizn = file(26)
-        If (prizn = "True" And Form1.RadioButton1.Checked = True) Or (prizn = "False" And Form1.RadioButton2.Checked = True) Then
-            prizn1 = CType(True, String)
+        reader.Close()
+        Dim runwayAbove As Boolean, course1RunwayAbove As String 'разворотная полоса 1-я пол. шнифтик =1, 2-я - шнифтик= 0
+        course1RunwayAbove = file(26)
+        If (course1RunwayAbove = "True" And Form1.RadioButton1.Checked = True) Or (course1RunwayAbove = "False" And Form1.RadioButton2.Checked = True) Then
+            runwayAbove = True
         Else
-            prizn1 = CType(False, String)
+            runwayAbove = False
         End If
         Dim brush As New SolidBrush(Color.Red)
         Dim brush1 As New SolidBrush(Color.Black)
@@ -160,9 +160,9 @@ Partial Public Class Form2
             XrQ1 = nexin * Atan((XrQ1))
             ty = L1 / m004
             ty = nexin * Atan((ty))
-            ' In this half XrQ1 is positive when prizn1 is True; the other branch uses the reverse
-            ' sign.
-            If CType(prizn1, Boolean) Then
+            ' In this half XrQ1 is positive when runwayAbove is True; the other branch uses the
+            ' reverse sign.
+            If runwayAbove Then
                 XrQ1 = Math.Abs(XrQ1)
             Else
                 XrQ1 = -Math.Abs(XrQ1)
@@ -184,7 +184,7 @@ Partial Public Class Form2
             Y90 = m005 + L1
             ' This block sets the boryS, boryY1 and Y90 values used below, and it is identical in
             ' both halves.
-            If CType(prizn1, Boolean) Then
+            If runwayAbove Then
                 boryS = m003 + L1
                 boryY1 = m002 + L1
                 Y90 = m005 - L1
@@ -205,7 +205,7 @@ Partial Public Class Form2
             XrQ1 = nexin * Atan((XrQ1))
             ty = L1 / m004
             ty = nexin * Atan((ty))
-            If CType(prizn1, Boolean) Then
+            If runwayAbove Then
                 XrQ1 = -Math.Abs(XrQ1)
             Else
                 XrQ1 = Math.Abs(XrQ1)
@@ -224,7 +224,7 @@ Partial Public Class Form2
             borPY = m004 + Math.Abs(L2)
             Y90 = m005 - L1
 
-            If CType(prizn1, Boolean) Then
+            If runwayAbove Then
                 boryS = m003 + L1
                 boryY1 = m002 + L1
                 Y90 = m005 - L1
@@ -241,7 +241,7 @@ Partial Public Class Form2
         Label41.Text = Math.Round(Skx99)
         Label8.Text = Ugol(CShort(CInt(Label4.Text))) - Math.Round(Skx99)
         Dim K As Integer
-        If CType(prizn1, Boolean) Then
+        If runwayAbove Then
             K = file(5) - file(6)
         Else
             K = file(2) - file(3)
@@ -252,7 +252,7 @@ Partial Public Class Form2
         Dim razdelin_okonept As Object
         razdelin_okoneptoIsh = Split(file(39), ",")
         razdelin_okongIsh = Split(file(40), ",")
-        If CType(prizn1, Boolean) = False Then ' минуты секунды
+        If runwayAbove = False Then ' минуты секунды
             razdelin_okonept = razdelin_okoneptoIsh
         Else
             razdelin_okonept = razdelin_okongIsh
@@ -290,11 +290,11 @@ Partial Public Class Form2
         zaryadka8 = CType(2 * mnm * Z6 / m005 * 0.25, Integer)
         Dim Skx25, Sq As Integer
         ' This is the straight distance left in file(7) after the two turn radii, divided by speed
-        ' m002 to give seconds. Sq then shifts it by the L1 share and is subtracted when prizn1 is
-        ' True.
+        ' m002 to give seconds. Sq then shifts it by the L1 share and is subtracted when runwayAbove
+        ' is True.
         Skx25 = CType(((file(7) - (Z3 + z4)) / m002), Integer)
         Sq = CType(L1 * (Skx25 + (zaryadka2 + zaryadka)) / boryS, Integer)
-        If CType(prizn1, Boolean) Then
+        If runwayAbove Then
             Skx25 = Skx25 - Sq
         Else
             Skx25 = Skx25 + Sq
@@ -303,7 +303,7 @@ Partial Public Class Form2
         Dim Bor2 As Integer
         Dim Uh2, rac, Sr3, Rr12 As Integer
         If Form1.RadioButton1.Checked = True Then
-            ' Unlike most choices here, Bor2 keys on RadioButton1 directly, not on prizn1.
+            ' Unlike most choices here, Bor2 keys on RadioButton1 directly, not on runwayAbove.
             Bor2 = file(35) + (file(36) - file(2))
         Else
             Bor2 = file(37) + (file(38) - file(5))
@@ -318,7 +318,7 @@ Partial Public Class Form2
         Z7 = CType(Y90 * Y90 / (9.80665 * Tan(U1 * y1)), Integer)
         Dim Ugol1, ugolPov, dopUgol, popr As Double
         Dim Ugol2, Ugol3, Bor3 As Integer
-        If CType(prizn1, Boolean) Then
+        If runwayAbove Then
             Ugol2 = CType(nexin * Atan(Rr1x1 / file(7)), Integer)
             dopUgol = 90 - Ugol2
             ugolPov = Ugol(CType(rr6i + dopUgol, Short))
@@ -349,28 +349,28 @@ Partial Public Class Form2
             Ugol1 = Ugol(CType(Ugol1 - popr, Short))
             Label48.Text = hB
         End If
-        ' prizn1 selects one of two mirrored layouts, with the red rectangle at y 450 or y 188 and
-        ' the labels and reference points placed to match.
-        If CType(prizn1, Boolean) = False Then  ' миниатюра-картинка шнифтик
+        ' runwayAbove selects one of two mirrored layouts, with the red rectangle at y 450 or y 188
+        ' and the labels and reference points placed to match.
+        If runwayAbove = False Then  ' миниатюра-картинка шнифтик
             e.Graphics.DrawRectangle(Pens.Red, 703, 450, 18, 130)
             e.Graphics.FillRectangle(brush, 703, 450, 18, 130)
             Dim Points1() As Point = {New Point(712, 355), New Point(697, 380), New Point(727, 380)}
-            e.Graphics.DrawPolygon(pencil, Points1)
+            e.Graphics.DrawPolygon(patternPen, Points1)
             e.Graphics.FillPolygon(brush1, Points1)
             graphicsObj.DrawString("(" & nasRound(CType(rasCM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 355)
             Dim Points2() As Point = {New Point(712, 255), New Point(727, 280), New Point(697, 280)}
-            e.Graphics.DrawPolygon(pencil, Points2)
+            e.Graphics.DrawPolygon(patternPen, Points2)
             e.Graphics.FillPolygon(brush1, Points2)
             graphicsObj.DrawString("(" & nasRound(CType(rasporYM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 255)
-            e.Graphics.DrawLine(pencil12, 412, 130, 362, 130)
-            e.Graphics.DrawLine(pencil12, 412, 255, 362, 255)
-            e.Graphics.DrawLine(pencil12, 662, 688, 662, 738)
-            e.Graphics.DrawLine(pencil12, 462, 688, 462, 738)
-            e.Graphics.DrawLine(pencil2, 390, 130, 390, 255)
-            e.Graphics.DrawLine(pencil2, 662, 710, 462, 710)
-            e.Graphics.DrawLine(pencil22, 530, 180, 412, 130)
-            e.Graphics.DrawLine(pencil22, 530, 255, 412, 255)
-            e.Graphics.DrawLine(pencil22, 690, 200, 662, 80)
+            e.Graphics.DrawLine(extensionPen, 412, 130, 362, 130)
+            e.Graphics.DrawLine(extensionPen, 412, 255, 362, 255)
+            e.Graphics.DrawLine(extensionPen, 662, 688, 662, 738)
+            e.Graphics.DrawLine(extensionPen, 462, 688, 462, 738)
+            e.Graphics.DrawLine(dimensionPen, 390, 130, 390, 255)
+            e.Graphics.DrawLine(dimensionPen, 662, 710, 462, 710)
+            e.Graphics.DrawLine(pointerPen, 530, 180, 412, 130)
+            e.Graphics.DrawLine(pointerPen, 530, 255, 412, 255)
+            e.Graphics.DrawLine(pointerPen, 690, 200, 662, 80)
 
             graphicsObj.DrawString(Ugol1 & Chr(176), drawFont, Brushes.Blue, 611, 170)
             graphicsObj.DrawString(Ugol2 & Chr(176), drawFont, Brushes.Blue, 490, 130)
@@ -380,10 +380,10 @@ Partial Public Class Form2
             graphicsObj.DrawString("(" & Str(file(12)) & ")", drawFont, Brushes.Black, 355, 700)
             graphicsObj.DrawString("(" & Str(file(11)) & ")", drawFont, Brushes.Black, 675, 700)
 
-            e.Graphics.DrawLine(pencil, 712, 380, 597, 380)
-            e.Graphics.DrawLine(pencil, 527, 380, 462, 380)
+            e.Graphics.DrawLine(patternPen, 712, 380, 597, 380)
+            e.Graphics.DrawLine(patternPen, 527, 380, 462, 380)
 
-            e.Graphics.DrawArc(pencil, 412, 280, 105, 99, 90, 90)
+            e.Graphics.DrawArc(patternPen, 412, 280, 105, 99, 90, 90)
 
             graphicsObj.DrawString(SecMin(Uh2), drawFont, Brushes.Black, 305, 175)
             graphicsObj.DrawString(SecMin(Skx25), drawFont, Brushes.Black, 525, 715)
@@ -468,50 +468,47 @@ Partial Public Class Form2
                 e.Graphics.FillEllipse(brush2, 705, 367, 14, 14)
                 graphicsObj.DrawString(tochka9 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 645, 382) 'альфа8
             End If
-            Dim myGraphic As Graphics = e.Graphics
             Dim myPath As GraphicsPath = New GraphicsPath
-            Dim myPen1 As New Pen(Color.Green, 10)
-            Dim myPen4 As New Pen(Color.Black, 5)
+            Dim windPen As New Pen(Color.Green, 10)
             myPath.AddLine(712, 459, 712, 569) 'Полоса аэродрома
             Dim myMatrix As New Matrix
-            myPen1.StartCap = LineCap.ArrowAnchor
-            myPen1.EndCap = LineCap.RoundAnchor
-            myPen4.StartCap = LineCap.ArrowAnchor
-            Dim gi As Integer = 0
-            If CType(prizn1, Boolean) Then
-                gi = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)) + 180, Short))
+            windPen.StartCap = LineCap.ArrowAnchor
+            windPen.EndCap = LineCap.RoundAnchor
+            Dim windAngle As Integer = 0
+            If runwayAbove Then
+                windAngle = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)) + 180, Short))
             Else
-                gi = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)), Short))
+                windAngle = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)), Short))
             End If
             ' This rotates the green arrow about (712, 514), the midpoint of its 459–569 path, by
-            ' the course relative to rr6i, plus 180° when prizn1 is True.
-            myMatrix.RotateAt(gi, New PointF(712, 514))
+            ' the course relative to rr6i, plus 180° when runwayAbove is True.
+            myMatrix.RotateAt(windAngle, New PointF(712, 514))
             myPath.Transform(myMatrix)
-            e.Graphics.DrawPath(myPen1, myPath)
+            e.Graphics.DrawPath(windPen, myPath)
         Else   ' КАРТИНКА право 1я полоса
             e.Graphics.DrawRectangle(Pens.Red, 703, 188, 18, 130)
             e.Graphics.FillRectangle(brush, 703, 188, 18, 130)
             Dim Points1() As Point = {New Point(712, 405), New Point(727, 430), New Point(697, 430)}
-            e.Graphics.DrawPolygon(pencil, Points1)
+            e.Graphics.DrawPolygon(patternPen, Points1)
             e.Graphics.FillPolygon(brush1, Points1)
             graphicsObj.DrawString("(" & nasRound(CType(rasCM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 395)
 
             'выбор азимута
             Dim Points2() As Point = {New Point(712, 505), New Point(697, 530), New Point(727, 530)}
-            e.Graphics.DrawPolygon(pencil, Points2)
+            e.Graphics.DrawPolygon(patternPen, Points2)
             e.Graphics.FillPolygon(brush1, Points2)
             graphicsObj.DrawString("(" & nasRound(CType(rasporYM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 495)
 
-            e.Graphics.DrawLine(pencil12, 412, 505, 362, 505) 'удвоенные значения
-            e.Graphics.DrawLine(pencil12, 412, 638, 362, 638)
-            e.Graphics.DrawLine(pencil12, 662, 80, 662, 30)
-            e.Graphics.DrawLine(pencil12, 462, 80, 462, 30)
-            e.Graphics.DrawLine(pencil2, 390, 505, 390, 638)
-            e.Graphics.DrawLine(pencil2, 662, 50, 462, 50)
+            e.Graphics.DrawLine(extensionPen, 412, 505, 362, 505) 'удвоенные значения
+            e.Graphics.DrawLine(extensionPen, 412, 638, 362, 638)
+            e.Graphics.DrawLine(extensionPen, 662, 80, 662, 30)
+            e.Graphics.DrawLine(extensionPen, 462, 80, 462, 30)
+            e.Graphics.DrawLine(dimensionPen, 390, 505, 390, 638)
+            e.Graphics.DrawLine(dimensionPen, 662, 50, 462, 50)
             'стрелки начальный курс
-            e.Graphics.DrawLine(pencil22, 530, 505, 412, 505)
-            e.Graphics.DrawLine(pencil22, 530, 588, 412, 638)
-            e.Graphics.DrawLine(pencil22, 690, 568, 662, 688)
+            e.Graphics.DrawLine(pointerPen, 530, 505, 412, 505)
+            e.Graphics.DrawLine(pointerPen, 530, 588, 412, 638)
+            e.Graphics.DrawLine(pointerPen, 690, 568, 662, 688)
 
             graphicsObj.DrawString(Ugol1 & Chr(176), drawFont, Brushes.Blue, 611, 568)
             graphicsObj.DrawString(Ugol2 & Chr(176), drawFont, Brushes.Blue, 465, 560)
@@ -524,9 +521,9 @@ Partial Public Class Form2
             graphicsObj.DrawString(SecMin(Uh2), drawFont, Brushes.Black, 305, 550)
             graphicsObj.DrawString(SecMin(Skx25), drawFont, Brushes.Black, 525, 10)
             graphicsObj.DrawString(nasRound(Skx25 * boryY1, 10), drawFont3, Brushes.Black, 535, 95)
-            e.Graphics.DrawLine(pencil, 712, 430, 597, 430)
-            e.Graphics.DrawLine(pencil, 527, 430, 462, 430)
-            e.Graphics.DrawArc(pencil, 412, 430, 100, 100, -180, 90)
+            e.Graphics.DrawLine(patternPen, 712, 430, 597, 430)
+            e.Graphics.DrawLine(patternPen, 527, 430, 462, 430)
+            e.Graphics.DrawArc(patternPen, 412, 430, 100, 100, -180, 90)
             graphicsObj.DrawString(Ugol(CType((Bsvet7 - XrQ1), Short)), drawFont, Brushes.Red, 532, 60)
             graphicsObj.DrawString(Ugol(CType((Bsvet5 + XrQ1), Short)), drawFont, Brushes.Red, 532, 410)
             'графики 1 линия ОК
@@ -597,25 +594,22 @@ Partial Public Class Form2
                 e.Graphics.FillEllipse(brush2, 705, 417, 14, 14)
                 graphicsObj.DrawString(tochka9 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 645, 400)
             End If
-            Dim myGraphic As Graphics = e.Graphics
             Dim myPath As GraphicsPath = New GraphicsPath
-            Dim myPen2 As New Pen(Color.Green, 10)
-            Dim myPen4 As New Pen(Color.Black, 5)
+            Dim windPen As New Pen(Color.Green, 10)
             myPath.AddLine(712, 197, 712, 307) 'Полоса аэродрома
             Dim myMatrix As New Matrix
-            myPen2.StartCap = LineCap.ArrowAnchor
-            myPen2.EndCap = LineCap.RoundAnchor
-            myPen4.StartCap = LineCap.ArrowAnchor
-            Dim g1 As Integer = 0
-            If CType(prizn1, Boolean) Then
-                g1 = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)) + 180, Short))
+            windPen.StartCap = LineCap.ArrowAnchor
+            windPen.EndCap = LineCap.RoundAnchor
+            Dim windAngle As Integer = 0
+            If runwayAbove Then
+                windAngle = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)) + 180, Short))
             Else
-                g1 = Ugol(CType(Form1.TextBox2.Text - CType(Label4.Text, Integer), Short))
+                windAngle = Ugol(CType(Form1.TextBox2.Text - CType(Label4.Text, Integer), Short))
             End If
             ' The pivot (712, 252) is the midpoint of the 197–307 path.
-            myMatrix.RotateAt(g1, New PointF(712, 252))
+            myMatrix.RotateAt(windAngle, New PointF(712, 252))
             myPath.Transform(myMatrix)
-            e.Graphics.DrawPath(myPen2, myPath)
+            e.Graphics.DrawPath(windPen, myPath)
         End If
         ' graphicsObj came from CreateGraphics in this method, so it is disposed at the end of a
         ' paint that draws to the end.

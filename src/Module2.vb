@@ -1,7 +1,7 @@
 Module Module2
 
     'Путь к файлу настроек config.ini
-    Public Dir1 As String
+    Public ConfigPath As String
 
     'Курс, приведенный к промежутку от 1 до 360 (360, а не 0)
     Public Function Ugol(ByVal angle As Integer) As Integer
