@@ -65,289 +65,295 @@ Partial Public Class Form2
         Dim drawFont2 As Font = New Font("Arial", 18, FontStyle.Bold)
         Dim drawFont3 As Font = New Font("Arial", 14, FontStyle.Bold)
         Dim graphicsObj As Graphics = Me.CreateGraphics()
-        Dim rasCM As String
+        Dim innerMarkerHeight As String
 
-        Dim rasporYM As String
+        Dim outerMarkerHeight As String
         Label29.Text = Form1.TextBox6.Text
         ' Below 15, each length is scaled by (1 - (v - 15) / 300), where v is the Label29 value.
         ' For file(16) = 1000 and v = -15 that gives 1000 + 100 = 1100. At exactly 15 the factor
         ' is 1, so this test and the <= 15 test further down agree.
         If CType(Label29.Text, Double) < 15 Then
             If Form1.RadioButton1.Checked = True Then
-                rasporYM = CType(Str(file(16)) - ((Str(Label29.Text) - 15) / 300 * Str(file(16))), String)
-                rasCM = CType(Str(file(17)) - ((Label29.Text - 15) / 300 * Str(file(17))), String)
+                outerMarkerHeight = CType(Str(file(16)) - ((Str(Label29.Text) - 15) / 300 * Str(file(16))), String)
+                innerMarkerHeight = CType(Str(file(17)) - ((Label29.Text - 15) / 300 * Str(file(17))), String)
             Else
-                rasporYM = CType(Str(file(24)) - ((Label29.Text - 15) / 300 * Str(file(24))), String)
-                rasCM = CType(Str(file(25)) - ((Label29.Text - 15) / 300 * Str(file(25))), String)
+                outerMarkerHeight = CType(Str(file(24)) - ((Label29.Text - 15) / 300 * Str(file(24))), String)
+                innerMarkerHeight = CType(Str(file(25)) - ((Label29.Text - 15) / 300 * Str(file(25))), String)
             End If
         Else
             If Form1.RadioButton1.Checked = True Then
-                rasporYM = CType(file(16), String)
-                rasCM = CType(file(17), String)
+                outerMarkerHeight = file(16)
+                innerMarkerHeight = file(17)
             Else
-                rasporYM = CType(file(24), String)
-                rasCM = CType(file(25), String)
+                outerMarkerHeight = file(24)
+                innerMarkerHeight = file(25)
             End If
         End If
-        Dim rr6i As Object
-        Dim Bsvet5, Bsvet8, Bsvet7 As Integer
-        rr6i = CType(Label4.Text, Integer)  ' угол мест исходной верхней полуплоскости
-        ' These are headings at +90, +180 and +270 from rr6i, brought back under 360, so rr6i =
-        ' 300 gives 30, 120 and 210. A sum of exactly 360 is kept as 360 (rr6i = 270 gives Bsvet5
-        ' = 360), never 0.
-        Bsvet5 = CType(rr6i + 90, Integer)
-        Bsvet8 = CType(rr6i + 180, Integer)
-        Bsvet7 = CType(rr6i + 270, Integer)
-        If rr6i = 360 Then
-            Bsvet5 = CType(rr6i - 270, Integer)
-            Bsvet8 = CType(rr6i - 180, Integer)
-            Bsvet7 = CType(rr6i - 90, Integer)
+        Dim heading As Integer
+        Dim heading90, heading180, heading270 As Integer
+        heading = CType(Label4.Text, Integer)  ' угол мест исходной верхней полуплоскости
+        ' These are headings at +90, +180 and +270 from heading, brought back under 360, so heading
+        ' = 300 gives 30, 120 and 210. A sum of exactly 360 is kept as 360 (heading = 270 gives
+        ' heading90 = 360), never 0.
+        heading90 = heading + 90
+        heading180 = heading + 180
+        heading270 = heading + 270
+        If heading = 360 Then
+            heading90 = heading - 270
+            heading180 = heading - 180
+            heading270 = heading - 90
         End If
-        If Bsvet5 > 360 Then
-            Bsvet5 = CType(rr6i - 270, Integer)
+        If heading90 > 360 Then
+            heading90 = heading - 270
         End If
-        If Bsvet8 > 360 Then
-            Bsvet8 = CType(rr6i - 180, Integer)
+        If heading180 > 360 Then
+            heading180 = heading - 180
         End If
-        If Bsvet7 > 360 Then
-            Bsvet7 = CType(rr6i - 90, Integer)
+        If heading270 > 360 Then
+            heading270 = heading - 90
         End If
-        Dim L1, L2 As Double
-        Dim LL As Double
-        Dim U1, U3, ty, nexin, Skx99, XrQ1 As Double
+        Dim windAcross, windAlong As Double
+        Dim windSpeed As Double
+        Dim radPerDeg, turn4Drift, downwindDrift, degPerRad, finalDrift, crosswindDrift As Double
         ' Division by 3.6 is the km/h to m/s conversion, matching the 9.80665 m/s² used in the
         ' turn formulas below; 360 becomes 100.
-        LL = CType(Label14.Text, Double) / 3.6
-        Dim m001, m002, m003, m004, m005 As Double
-        m001 = CType(file(28), Double) / 3.6
-        m002 = CType(file(48), Double) / 3.6
-        m003 = CType(file(29), Double) / 3.6
-        m004 = CType(file(30), Double) / 3.6
-        m005 = CType(file(31), Double) / 3.6
-        Dim m006 As Double
-        m006 = CType(file(32), Double) / 3.6
+        windSpeed = CType(Label14.Text, Double) / 3.6
+        Dim turn1Speed, crosswindSpeed, turn2Speed, downwindSpeed, turn4Speed As Double
+        turn1Speed = CType(file(28), Double) / 3.6
+        crosswindSpeed = CType(file(48), Double) / 3.6
+        turn2Speed = CType(file(29), Double) / 3.6
+        downwindSpeed = CType(file(30), Double) / 3.6
+        turn4Speed = CType(file(31), Double) / 3.6
+        Dim finalSpeed As Double
+        finalSpeed = CType(file(32), Double) / 3.6
         Dim psi As Double
-        Dim bos1 As Double
-        Dim PLT, mnm As Double
-        Dim X90, Y90 As Double
-        Dim boryY1, boryS As Double
-        Dim borPY As Double
-        ' 4·atan(1) is π; nexin converts radians to degrees and U1 converts degrees to radians.
-        mnm = 4 * Atan(1)
-        nexin = 180 / mnm
-        U1 = mnm / 180
+        Dim relativeWind As Double
+        Dim finalGroundSpeed, pi As Double
+        Dim turn1GroundSpeed, turn4GroundSpeed As Double
+        Dim crosswindGroundSpeed, turn2GroundSpeed As Double
+        Dim downwindGroundSpeed As Double
+        ' 4·atan(1) is π; degPerRad converts radians to degrees and radPerDeg converts degrees to
+        ' radians.
+        pi = 4 * Atan(1)
+        degPerRad = 180 / pi
+        radPerDeg = pi / 180
         psi = CType(Form1.TextBox2.Text, Double) - CType(Label4.Text, Integer) 'курс от северной части полуплоскости
-        ' L1 is the component of LL at right angles to heading rr6i and L2 the component along it,
-        ' since sin(90 - psi) equals cos(psi). With psi = 30° and LL = 10, L1 = 5 and L2 ≈ 8.66.
-        L1 = LL * Sin(U1 * psi) 'десантурная дальность цели
-        L2 = LL * Sin(U1 * (90 - psi))
-        bos1 = Ugol(CType(Form1.TextBox2.Text - CType(Label4.Text, Integer), Short))
+        ' windAcross is the component of windSpeed at right angles to heading and windAlong the
+        ' component along it, since sin(90 - psi) equals cos(psi). With psi = 30° and windSpeed =
+        ' 10, windAcross = 5 and windAlong ≈ 8.66.
+        windAcross = windSpeed * Sin(radPerDeg * psi) 'десантурная дальность цели
+        windAlong = windSpeed * Sin(radPerDeg * (90 - psi))
+        relativeWind = Ugol(CType(Form1.TextBox2.Text - CType(Label4.Text, Integer), Short))
 
-        ' Courses more than 90° away from rr6i take this branch, where |L2| is added to m001 and
-        ' m006 instead of subtracted.
-        If bos1 > 90 And bos1 < 270 Then 'для работы вблизи точки ФТО цели находящейся за ТО
+        ' Courses more than 90° away from heading take this branch, where |windAlong| is added to
+        ' turn1Speed and finalSpeed instead of subtracted.
+        If relativeWind > 90 And relativeWind < 270 Then 'для работы вблизи точки ФТО цели находящейся за ТО
             Dim bosCOSYM As Double
             bosCOSYM = (CType(Form1.TextBox2.Text, Double) - 360) - CType(Label4.Text, Integer) 'курс от северной части полуплоскости
             bosCOSYM = 180 - bosCOSYM
-            Skx99 = L1 / m006
-            Skx99 = nexin * Atan((Skx99))
+            finalDrift = windAcross / finalSpeed
+            finalDrift = degPerRad * Atan((finalDrift))
             If Math.Sign(bosCOSYM) = -1 Then
-                Skx99 = -Skx99
+                finalDrift = -finalDrift
             Else
-                Skx99 = -Skx99
+                finalDrift = -finalDrift
             End If
-            XrQ1 = L2 / m002
-            XrQ1 = nexin * Atan((XrQ1))
-            ty = L1 / m004
-            ty = nexin * Atan((ty))
-            ' In this half XrQ1 is positive when runwayAbove is True; the other branch uses the
-            ' reverse sign.
+            crosswindDrift = windAlong / crosswindSpeed
+            crosswindDrift = degPerRad * Atan((crosswindDrift))
+            downwindDrift = windAcross / downwindSpeed
+            downwindDrift = degPerRad * Atan((downwindDrift))
+            ' In this half crosswindDrift is positive when runwayAbove is True; the other branch
+            ' uses the reverse sign.
             If runwayAbove Then
-                XrQ1 = Math.Abs(XrQ1)
+                crosswindDrift = Math.Abs(crosswindDrift)
             Else
-                XrQ1 = -Math.Abs(XrQ1)
+                crosswindDrift = -Math.Abs(crosswindDrift)
             End If
-            ' U3 always ends with the sign opposite to XrQ1 (negated when XrQ1 is zero or
-            ' positive).
-            U3 = Math.Abs(L2) / m005
-            U3 = nexin * Atan((U3))
-            If Math.Sign(XrQ1) = -1 Then
-                U3 = U3
+            ' turn4Drift always ends with the sign opposite to crosswindDrift (negated when
+            ' crosswindDrift is zero or positive).
+            turn4Drift = Math.Abs(windAlong) / turn4Speed
+            turn4Drift = degPerRad * Atan((turn4Drift))
+            If Math.Sign(crosswindDrift) = -1 Then
+                turn4Drift = turn4Drift
             Else
-                U3 = -U3
+                turn4Drift = -turn4Drift
             End If
-            X90 = m001 + Math.Abs(L2)
-            PLT = m006 + Math.Abs(L2)
-            boryS = m003 + L1
-            boryY1 = m002 + L1
-            borPY = m004 - Math.Abs(L2)
-            Y90 = m005 + L1
-            ' This block sets the boryS, boryY1 and Y90 values used below, and it is identical in
-            ' both halves.
+            turn1GroundSpeed = turn1Speed + Math.Abs(windAlong)
+            finalGroundSpeed = finalSpeed + Math.Abs(windAlong)
+            turn2GroundSpeed = turn2Speed + windAcross
+            crosswindGroundSpeed = crosswindSpeed + windAcross
+            downwindGroundSpeed = downwindSpeed - Math.Abs(windAlong)
+            turn4GroundSpeed = turn4Speed + windAcross
+            ' This block sets the turn2GroundSpeed, crosswindGroundSpeed and turn4GroundSpeed values
+            ' used below, and it is identical in both halves.
             If runwayAbove Then
-                boryS = m003 + L1
-                boryY1 = m002 + L1
-                Y90 = m005 - L1
+                turn2GroundSpeed = turn2Speed + windAcross
+                crosswindGroundSpeed = crosswindSpeed + windAcross
+                turn4GroundSpeed = turn4Speed - windAcross
             Else
-                boryS = m003 - L1
-                boryY1 = m002 - L1
-                Y90 = m005 + L1
+                turn2GroundSpeed = turn2Speed - windAcross
+                crosswindGroundSpeed = crosswindSpeed - windAcross
+                turn4GroundSpeed = turn4Speed + windAcross
             End If
         Else
-            Skx99 = L1 / m006
-            Skx99 = nexin * Atan((Skx99))
+            finalDrift = windAcross / finalSpeed
+            finalDrift = degPerRad * Atan((finalDrift))
             If Math.Sign(psi) = -1 Then
-                Skx99 = -Skx99
+                finalDrift = -finalDrift
             Else
-                Skx99 = -Skx99
+                finalDrift = -finalDrift
             End If
-            XrQ1 = L2 / m002
-            XrQ1 = nexin * Atan((XrQ1))
-            ty = L1 / m004
-            ty = nexin * Atan((ty))
+            crosswindDrift = windAlong / crosswindSpeed
+            crosswindDrift = degPerRad * Atan((crosswindDrift))
+            downwindDrift = windAcross / downwindSpeed
+            downwindDrift = degPerRad * Atan((downwindDrift))
             If runwayAbove Then
-                XrQ1 = -Math.Abs(XrQ1)
+                crosswindDrift = -Math.Abs(crosswindDrift)
             Else
-                XrQ1 = Math.Abs(XrQ1)
+                crosswindDrift = Math.Abs(crosswindDrift)
             End If
-            U3 = Math.Abs(L2) / m005
-            U3 = nexin * Atan((U3))
-            If Math.Sign(XrQ1) = -1 Then
-                U3 = U3
+            turn4Drift = Math.Abs(windAlong) / turn4Speed
+            turn4Drift = degPerRad * Atan((turn4Drift))
+            If Math.Sign(crosswindDrift) = -1 Then
+                turn4Drift = turn4Drift
             Else
-                U3 = -U3
+                turn4Drift = -turn4Drift
             End If
-            X90 = m001 - Math.Abs(L2)
-            PLT = m006 - Math.Abs(L2)
-            boryS = m003 - L1
-            boryY1 = m002 - L1
-            borPY = m004 + Math.Abs(L2)
-            Y90 = m005 - L1
+            turn1GroundSpeed = turn1Speed - Math.Abs(windAlong)
+            finalGroundSpeed = finalSpeed - Math.Abs(windAlong)
+            turn2GroundSpeed = turn2Speed - windAcross
+            crosswindGroundSpeed = crosswindSpeed - windAcross
+            downwindGroundSpeed = downwindSpeed + Math.Abs(windAlong)
+            turn4GroundSpeed = turn4Speed - windAcross
 
             If runwayAbove Then
-                boryS = m003 + L1
-                boryY1 = m002 + L1
-                Y90 = m005 - L1
+                turn2GroundSpeed = turn2Speed + windAcross
+                crosswindGroundSpeed = crosswindSpeed + windAcross
+                turn4GroundSpeed = turn4Speed - windAcross
             Else
-                boryS = m003 - L1
-                boryY1 = m002 - L1
-                Y90 = m005 + L1
+                turn2GroundSpeed = turn2Speed - windAcross
+                crosswindGroundSpeed = crosswindSpeed - windAcross
+                turn4GroundSpeed = turn4Speed + windAcross
             End If
         End If
-        Dim zaryadka, zaryadka2, zaryadka6, zaryadka8 As Integer
-        Dim Rr1x1 As Integer
-        ' Label8 shows the Ugol value of rr6i minus the rounded Skx99 that Label41 also shows.
+        Dim turn2Time, turn1Time, turn3Time, turn4Time As Integer
+        Dim downwindDistance As Integer
+        ' Label8 shows the Ugol value of heading minus the rounded finalDrift that Label41 also
+        ' shows.
         Label31.Text = Ugol(CShort(CInt(Label4.Text)))
-        Label41.Text = Math.Round(Skx99)
-        Label8.Text = Ugol(CShort(CInt(Label4.Text))) - Math.Round(Skx99)
+        Label41.Text = Math.Round(finalDrift)
+        Label8.Text = Ugol(CShort(CInt(Label4.Text))) - Math.Round(finalDrift)
         Dim K As Integer
         If runwayAbove Then
             K = file(5) - file(6)
         Else
             K = file(2) - file(3)
         End If
-        Label57.Text = Ugol(CType(nexin * Atan(K / file(7)), Short)) & Chr(176)
-        Label59.Text = Math.Round(nexin * Atan(K / file(7)), 1) & Chr(176)
-        Dim razdelin_okoneptoIsh, razdelin_okongIsh As Object
-        Dim razdelin_okonept As Object
-        razdelin_okoneptoIsh = Split(file(39), ",")
-        razdelin_okongIsh = Split(file(40), ",")
+        Label57.Text = Ugol(CType(degPerRad * Atan(K / file(7)), Short)) & Chr(176)
+        Label59.Text = Math.Round(degPerRad * Atan(K / file(7)), 1) & Chr(176)
+        Dim glideAngleBelow, glideAngleAbove As Object
+        Dim glideAngleParts As Object
+        glideAngleBelow = Split(file(39), ",")
+        glideAngleAbove = Split(file(40), ",")
         If runwayAbove = False Then ' минуты секунды
-            razdelin_okonept = razdelin_okoneptoIsh
+            glideAngleParts = glideAngleBelow
         Else
-            razdelin_okonept = razdelin_okongIsh
+            glideAngleParts = glideAngleAbove
         End If
-        Dim ncN As Object
+        Dim glideAngle As Object
         ' The "a,b" pair from config is read as a + b/60, so "3,30" gives 3.5, which is then used
         ' as an angle in degrees. Both config fields need at least two comma-separated parts.
-        ncN = (razdelin_okonept(0) * 60 + razdelin_okonept(1)) / 60
-        Dim Fx, S, hB As Double
+        glideAngle = (glideAngleParts(0) * 60 + glideAngleParts(1)) / 60
+        Dim descentRate, glideHeight, glideDistance As Double
         If Label29.Text <= 15 Then
-            S = Str(file(15)) + ((Str(Label29.Text) - 15) / 300 * Str(file(15)))
-            ' With S = 300 and ncN = 3°, S / tan(ncN) is about 5724 before nasRound.
-            hB = nasRound(S / Tan(U1 * ncN), 10)
+            glideHeight = Str(file(15)) + ((Str(Label29.Text) - 15) / 300 * Str(file(15)))
+            ' With glideHeight = 300 and glideAngle = 3°, glideHeight / tan(glideAngle) is about
+            ' 5724 before nasRound.
+            glideDistance = nasRound(glideHeight / Tan(radPerDeg * glideAngle), 10)
         Else
-            S = Str(file(15))
-            hB = nasRound(S / Tan(U1 * ncN), 10)
+            glideHeight = Str(file(15))
+            glideDistance = nasRound(glideHeight / Tan(radPerDeg * glideAngle), 10)
         End If
-        ' This equals S·PLT/hB, so S = 300, hB = 5720 and PLT = 70 give 3.67, shown as 3.7.
-        Fx = S / (hB / PLT)
-        Label50.Text = Math.Round(Fx, 1)
-        Dim y1 As Integer
-        Dim Z3, z4, Z5, Z6, Z7 As Integer
-        y1 = CType(file(33), Integer)
+        ' This equals glideHeight·finalGroundSpeed/glideDistance, so glideHeight = 300,
+        ' glideDistance = 5720 and finalGroundSpeed = 70 give 3.67, shown as 3.7.
+        descentRate = glideHeight / (glideDistance / finalGroundSpeed)
+        Label50.Text = Math.Round(descentRate, 1)
+        Dim bankAngle As Integer
+        Dim turn1Radius, turn2Radius, turn3Radius, turn4Radius, turn4GroundRadius As Integer
+        bankAngle = CType(file(33), Integer)
         ' This is the standard-gravity turn radius r = v² / (g·tan(angle)), with the angle in
         ' degrees from file(33). At 100 m/s and 30° it gives about 1766 m.
-        Z3 = CType(m001 * m001 / (9.80665 * Tan(U1 * y1)), Integer)
+        turn1Radius = CType(turn1Speed * turn1Speed / (9.80665 * Tan(radPerDeg * bankAngle)), Integer)
         ' This is the time for a quarter circle, 2πr / v / 4, so 1766 m at 100 m/s gives about 28
         ' s. CType to Integer rounds halves to even.
-        zaryadka2 = CType(2 * mnm * Z3 / m001 * 0.25, Integer)
-        z4 = CType(m003 * m003 / (9.80665 * Tan(U1 * y1)), Integer)
-        zaryadka = CType(2 * mnm * z4 / m003 * 0.25, Integer)
-        Z5 = CType(m004 * m004 / (9.80665 * Tan(U1 * y1)), Integer)
-        zaryadka6 = CType(2 * mnm * Z5 / m004 * 0.25, Integer)
-        Z6 = CType(m005 * m005 / (9.80665 * Tan(U1 * y1)), Integer)
-        zaryadka8 = CType(2 * mnm * Z6 / m005 * 0.25, Integer)
-        Dim Skx25, Sq As Integer
-        ' This is the straight distance left in file(7) after the two turn radii, divided by speed
-        ' m002 to give seconds. Sq then shifts it by the L1 share and is subtracted when runwayAbove
-        ' is True.
-        Skx25 = CType(((file(7) - (Z3 + z4)) / m002), Integer)
-        Sq = CType(L1 * (Skx25 + (zaryadka2 + zaryadka)) / boryS, Integer)
+        turn1Time = CType(2 * pi * turn1Radius / turn1Speed * 0.25, Integer)
+        turn2Radius = CType(turn2Speed * turn2Speed / (9.80665 * Tan(radPerDeg * bankAngle)), Integer)
+        turn2Time = CType(2 * pi * turn2Radius / turn2Speed * 0.25, Integer)
+        turn3Radius = CType(downwindSpeed * downwindSpeed / (9.80665 * Tan(radPerDeg * bankAngle)), Integer)
+        turn3Time = CType(2 * pi * turn3Radius / downwindSpeed * 0.25, Integer)
+        turn4Radius = CType(turn4Speed * turn4Speed / (9.80665 * Tan(radPerDeg * bankAngle)), Integer)
+        turn4Time = CType(2 * pi * turn4Radius / turn4Speed * 0.25, Integer)
+        Dim crosswindTime, crosswindTimeShift As Integer
+        ' This is the straight distance left in file(7) after the two turn radii, divided by
+        ' crosswindSpeed to give seconds. crosswindTimeShift then shifts it by the windAcross share
+        ' and is subtracted when runwayAbove is True.
+        crosswindTime = CType(((file(7) - (turn1Radius + turn2Radius)) / crosswindSpeed), Integer)
+        crosswindTimeShift = CType(windAcross * (crosswindTime + (turn1Time + turn2Time)) / turn2GroundSpeed, Integer)
         If runwayAbove Then
-            Skx25 = Skx25 - Sq
+            crosswindTime = crosswindTime - crosswindTimeShift
         Else
-            Skx25 = Skx25 + Sq
+            crosswindTime = crosswindTime + crosswindTimeShift
         End If
 
-        Dim Bor2 As Integer
-        Dim Uh2, rac, Sr3, Rr12 As Integer
+        Dim downwindLength As Integer
+        Dim downwindTime, turn4Shift, downwindShift, downwindTimeShift As Integer
         If Form1.RadioButton1.Checked = True Then
-            ' Unlike most choices here, Bor2 keys on RadioButton1 directly, not on runwayAbove.
-            Bor2 = file(35) + (file(36) - file(2))
+            ' Unlike most choices here, downwindLength keys on RadioButton1 directly, not on
+            ' runwayAbove.
+            downwindLength = file(35) + (file(36) - file(2))
         Else
-            Bor2 = file(37) + (file(38) - file(5))
+            downwindLength = file(37) + (file(38) - file(5))
         End If
-        Uh2 = CType(Bor2 / m004, Integer)
-        Rr12 = CType(L2 * (Uh2 + zaryadka6 + zaryadka8) / borPY, Integer)
-        Uh2 = Uh2 - Rr12
-        Sr3 = CType(L2 * (zaryadka6 + zaryadka8), Integer)
-        rac = CType(L1 * zaryadka8, Integer)
+        downwindTime = CType(downwindLength / downwindSpeed, Integer)
+        downwindTimeShift = CType(windAlong * (downwindTime + turn3Time + turn4Time) / downwindGroundSpeed, Integer)
+        downwindTime = downwindTime - downwindTimeShift
+        downwindShift = CType(windAlong * (turn3Time + turn4Time), Integer)
+        turn4Shift = CType(windAcross * turn4Time, Integer)
 
-        Rr1x1 = Bor2 - Sr3
-        Z7 = CType(Y90 * Y90 / (9.80665 * Tan(U1 * y1)), Integer)
+        downwindDistance = downwindLength - downwindShift
+        turn4GroundRadius = CType(turn4GroundSpeed * turn4GroundSpeed / (9.80665 * Tan(radPerDeg * bankAngle)), Integer)
         Dim Ugol1, ugolPov, dopUgol, popr As Double
         Dim Ugol2, Ugol3, Bor3 As Integer
         If runwayAbove Then
-            Ugol2 = CType(nexin * Atan(Rr1x1 / file(7)), Integer)
+            Ugol2 = CType(degPerRad * Atan(downwindDistance / file(7)), Integer)
             dopUgol = 90 - Ugol2
-            ugolPov = Ugol(CType(rr6i + dopUgol, Short))
+            ugolPov = Ugol(CType(heading + dopUgol, Short))
             Ugol2 = CType(ugolPov, Integer)
-            Ugol3 = Ugol(CType(rr6i + 90, Short))
-            Bor3 = CType(file(38) - file(5) + Z6 + file(35), Integer)
-            Ugol1 = Ugol(CType(rr6i + (nexin * Atan(Z6 / Bor3)), Short))
-            popr = nexin * Atan(rac / Bor3)
-            ' popr is negated unless Skx99 is negative.
-            If Math.Sign(Skx99) = -1 Then
+            Ugol3 = Ugol(CType(heading + 90, Short))
+            Bor3 = CType(file(38) - file(5) + turn4Radius + file(35), Integer)
+            Ugol1 = Ugol(CType(heading + (degPerRad * Atan(turn4Radius / Bor3)), Short))
+            popr = degPerRad * Atan(turn4Shift / Bor3)
+            ' popr is negated unless finalDrift is negative.
+            If Math.Sign(finalDrift) = -1 Then
                 popr = popr
             Else
                 popr = -popr
             End If
             Ugol1 = Ugol(CType(Ugol1 + popr, Short))
-            Label48.Text = hB
+            Label48.Text = glideDistance
         Else
-            Ugol2 = Ugol(CType(rr6i - (nexin * Atan(file(7) / Rr1x1)), Short))
-            Ugol3 = Ugol(CType(rr6i - 90, Short))
-            Bor3 = CType(file(36) - file(2) + Z6 + file(35), Integer)
-            Ugol1 = Ugol(CType(rr6i - (nexin * Atan(Z6 / Bor3)), Short))
-            popr = nexin * Atan(rac / Bor3)
-            If Math.Sign(Skx99) = -1 Then
+            Ugol2 = Ugol(CType(heading - (degPerRad * Atan(file(7) / downwindDistance)), Short))
+            Ugol3 = Ugol(CType(heading - 90, Short))
+            Bor3 = CType(file(36) - file(2) + turn4Radius + file(35), Integer)
+            Ugol1 = Ugol(CType(heading - (degPerRad * Atan(turn4Radius / Bor3)), Short))
+            popr = degPerRad * Atan(turn4Shift / Bor3)
+            If Math.Sign(finalDrift) = -1 Then
                 popr = popr
             Else
                 popr = -popr
             End If
             Ugol1 = Ugol(CType(Ugol1 - popr, Short))
-            Label48.Text = hB
+            Label48.Text = glideDistance
         End If
         ' runwayAbove selects one of two mirrored layouts, with the red rectangle at y 450 or y 188
         ' and the labels and reference points placed to match.
@@ -357,11 +363,11 @@ Partial Public Class Form2
             Dim Points1() As Point = {New Point(712, 355), New Point(697, 380), New Point(727, 380)}
             e.Graphics.DrawPolygon(patternPen, Points1)
             e.Graphics.FillPolygon(brush1, Points1)
-            graphicsObj.DrawString("(" & nasRound(CType(rasCM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 355)
+            graphicsObj.DrawString("(" & nasRound(CType(innerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 355)
             Dim Points2() As Point = {New Point(712, 255), New Point(727, 280), New Point(697, 280)}
             e.Graphics.DrawPolygon(patternPen, Points2)
             e.Graphics.FillPolygon(brush1, Points2)
-            graphicsObj.DrawString("(" & nasRound(CType(rasporYM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 255)
+            graphicsObj.DrawString("(" & nasRound(CType(outerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 255)
             e.Graphics.DrawLine(extensionPen, 412, 130, 362, 130)
             e.Graphics.DrawLine(extensionPen, 412, 255, 362, 255)
             e.Graphics.DrawLine(extensionPen, 662, 688, 662, 738)
@@ -385,17 +391,16 @@ Partial Public Class Form2
 
             e.Graphics.DrawArc(patternPen, 412, 280, 105, 99, 90, 90)
 
-            graphicsObj.DrawString(SecMin(Uh2), drawFont, Brushes.Black, 305, 175)
-            graphicsObj.DrawString(SecMin(Skx25), drawFont, Brushes.Black, 525, 715)
-            graphicsObj.DrawString(nasRound(Skx25 * boryY1, 10), drawFont3, Brushes.Black, 535, 645)
-            graphicsObj.DrawString(Ugol(CType((Bsvet7 - U3), Short)), drawFont, Brushes.Red, 532, 60)
-            graphicsObj.DrawString(Ugol(CType((Bsvet5 - XrQ1), Short)), drawFont, Brushes.Red, 532, 360)
-            'графики 1 линия ОК
-            Dim H1, Sh1 As Integer
-            H1 = CType((file(7) - z4) / m003, Integer)
-            Sh1 = CType(L1 * (H1 + zaryadka) / boryS, Integer)
-            H1 = H1 + Sh1
-            graphicsObj.DrawString(SecMin(H1), drawFont, Brushes.Black, 525, 400)
+            graphicsObj.DrawString(SecMin(downwindTime), drawFont, Brushes.Black, 305, 175)
+            graphicsObj.DrawString(SecMin(crosswindTime), drawFont, Brushes.Black, 525, 715)
+            graphicsObj.DrawString(nasRound(crosswindTime * crosswindGroundSpeed, 10), drawFont3, Brushes.Black, 535, 645)
+            graphicsObj.DrawString(Ugol(CType((heading270 - turn4Drift), Short)), drawFont, Brushes.Red, 532, 60)
+            graphicsObj.DrawString(Ugol(CType((heading90 - crosswindDrift), Short)), drawFont, Brushes.Red, 532, 360)
+            Dim baseTime, baseTimeShift As Integer
+            baseTime = CType((file(7) - turn2Radius) / turn2Speed, Integer)
+            baseTimeShift = CType(windAcross * (baseTime + turn2Time) / turn2GroundSpeed, Integer)
+            baseTime = baseTime + baseTimeShift
+            graphicsObj.DrawString(SecMin(baseTime), drawFont, Brushes.Black, 525, 400)
 
             ' graphicsObj comes from CreateGraphics and is separate from e.Graphics, so these
             ' transforms move only the text drawn through it, never the shapes. With 270° applied,
@@ -403,46 +408,46 @@ Partial Public Class Form2
             ' (420, 225).
             graphicsObj.TranslateTransform(395, 415)
             graphicsObj.RotateTransform(270)
-            graphicsObj.DrawString(Ugol(CType((Bsvet8 - ty), Short)), drawFont, Brushes.Red, 0, 0)
-            graphicsObj.DrawString(nasRound((Bor2 - Sr3), 10), drawFont3, Brushes.Black, 190, 25)
+            graphicsObj.DrawString(Ugol(CType((heading180 - downwindDrift), Short)), drawFont, Brushes.Red, 0, 0)
+            graphicsObj.DrawString(nasRound((downwindLength - downwindShift), 10), drawFont3, Brushes.Black, 190, 25)
             ' Adding 90° to the 270° cancels the rotation but keeps the (395, 415) translation, so
             ' (133, 254) lands at (528, 669).
             graphicsObj.RotateTransform(90)
-            graphicsObj.DrawString(Ugol(CType((Bsvet5 - XrQ1), Short)), drawFont, Brushes.Red, 133, 254)
-            Dim SN1Z, SN1Y As Integer
+            graphicsObj.DrawString(Ugol(CType((heading90 - crosswindDrift), Short)), drawFont, Brushes.Red, 133, 254)
+            Dim originX, originY As Integer
             Dim Sx1, Sx2, Sx3, Sx4, Sx5, Sx6, Sx7, Sx8, Sx9 As Integer
             Dim Sy1, Sy2, Sy3, Sy4, Sy5, Sy6 As Integer
             Dim tochka1, tochka2, tochka3, tochka4, tochka5, tochka6, tochka7, tochka8, tochka9 As Integer
-            SN1Z = CType(file(8), Integer)
-            SN1Y = CType(file(9), Integer)
-            Sx1 = CType(SN1Z + file(2), Integer)
-            Sy1 = CType(SN1Y + file(7), Integer)
-            ' Each reference-point bearing is rr6i minus the angle of (Sx, Sy); the mirrored
+            originX = CType(file(8), Integer)
+            originY = CType(file(9), Integer)
+            Sx1 = CType(originX + file(2), Integer)
+            Sy1 = CType(originY + file(7), Integer)
+            ' Each reference-point bearing is heading minus the angle of (Sx, Sy); the mirrored
             ' layout adds instead. The `/` divides as Double, so Sx = 0 with a nonzero Sy gives
             ' ±90° rather than an error.
-            tochka1 = Ugol(CType(rr6i - (nexin * Atan((Sy1) / (Sx1))), Short))
-            Sx2 = CType(SN1Z + file(2) + Rr1x1, Integer)
-            Sy2 = CType(SN1Y + file(7), Integer)
-            tochka2 = Ugol(CType(rr6i - (nexin * Atan((Sy2) / (Sx2))), Short))
-            Sx3 = CType(SN1Z + file(2) + Rr1x1 + Z5, Integer)
-            Sy3 = CType(SN1Y + file(7) - Z5, Integer)
-            tochka3 = Ugol(CType(rr6i - (nexin * Atan((Sy3) / (Sx3))), Short))
-            Sx4 = CType(SN1Z + file(2) + Rr1x1 + Z5, Integer)
-            Sy4 = SN1Y + Z5
-            tochka4 = Ugol(CType(rr6i - (nexin * Atan((Sy4) / (Sx4))), Short))
-            Sx5 = CType(SN1Z + file(2) + Rr1x1, Integer)
-            Sy5 = SN1Y
-            tochka5 = Ugol(CType(rr6i - (nexin * Atan((Sy5) / (Sx5))), Short))
-            Sx6 = CType(SN1Z + Rr1x1 / 2 + file(2), Integer)
-            Sy6 = SN1Y
-            tochka6 = Ugol(CType(rr6i - (nexin * Atan((Sy6) / (Sx6))), Short))
-            Sx7 = CType(SN1Z + file(2), Integer)
-            tochka7 = Ugol(CType(rr6i - (nexin * Atan((Sy6) / (Sx7))), Short))
-            Sx8 = CType(SN1Z + (file(2) - file(3)) / 2, Integer)
-            tochka8 = Ugol(CType(rr6i - (nexin * Atan((Sy6) / (Sx8))), Short))
+            tochka1 = Ugol(CType(heading - (degPerRad * Atan((Sy1) / (Sx1))), Short))
+            Sx2 = CType(originX + file(2) + downwindDistance, Integer)
+            Sy2 = CType(originY + file(7), Integer)
+            tochka2 = Ugol(CType(heading - (degPerRad * Atan((Sy2) / (Sx2))), Short))
+            Sx3 = CType(originX + file(2) + downwindDistance + turn3Radius, Integer)
+            Sy3 = CType(originY + file(7) - turn3Radius, Integer)
+            tochka3 = Ugol(CType(heading - (degPerRad * Atan((Sy3) / (Sx3))), Short))
+            Sx4 = CType(originX + file(2) + downwindDistance + turn3Radius, Integer)
+            Sy4 = originY + turn3Radius
+            tochka4 = Ugol(CType(heading - (degPerRad * Atan((Sy4) / (Sx4))), Short))
+            Sx5 = CType(originX + file(2) + downwindDistance, Integer)
+            Sy5 = originY
+            tochka5 = Ugol(CType(heading - (degPerRad * Atan((Sy5) / (Sx5))), Short))
+            Sx6 = CType(originX + downwindDistance / 2 + file(2), Integer)
+            Sy6 = originY
+            tochka6 = Ugol(CType(heading - (degPerRad * Atan((Sy6) / (Sx6))), Short))
+            Sx7 = CType(originX + file(2), Integer)
+            tochka7 = Ugol(CType(heading - (degPerRad * Atan((Sy6) / (Sx7))), Short))
+            Sx8 = CType(originX + (file(2) - file(3)) / 2, Integer)
+            tochka8 = Ugol(CType(heading - (degPerRad * Atan((Sy6) / (Sx8))), Short))
             'В1
-            Sx9 = CType(SN1Z + file(3), Integer)
-            tochka9 = Ugol(CType(rr6i - (nexin * Atan((Sy6) / (Sx9))), Short))
+            Sx9 = CType(originX + file(3), Integer)
+            tochka9 = Ugol(CType(heading - (degPerRad * Atan((Sy6) / (Sx9))), Short))
             'В2
             If Form1.CheckBox1.Checked = True Then
                 ' The markers use plain form coordinates, so the translation left from the rotated
@@ -481,7 +486,7 @@ Partial Public Class Form2
                 windAngle = Ugol(CType((Form1.TextBox2.Text - CType(Label4.Text, Integer)), Short))
             End If
             ' This rotates the green arrow about (712, 514), the midpoint of its 459–569 path, by
-            ' the course relative to rr6i, plus 180° when runwayAbove is True.
+            ' the course relative to heading, plus 180° when runwayAbove is True.
             myMatrix.RotateAt(windAngle, New PointF(712, 514))
             myPath.Transform(myMatrix)
             e.Graphics.DrawPath(windPen, myPath)
@@ -491,13 +496,13 @@ Partial Public Class Form2
             Dim Points1() As Point = {New Point(712, 405), New Point(727, 430), New Point(697, 430)}
             e.Graphics.DrawPolygon(patternPen, Points1)
             e.Graphics.FillPolygon(brush1, Points1)
-            graphicsObj.DrawString("(" & nasRound(CType(rasCM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 395)
+            graphicsObj.DrawString("(" & nasRound(CType(innerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 395)
 
             'выбор азимута
             Dim Points2() As Point = {New Point(712, 505), New Point(697, 530), New Point(727, 530)}
             e.Graphics.DrawPolygon(patternPen, Points2)
             e.Graphics.FillPolygon(brush1, Points2)
-            graphicsObj.DrawString("(" & nasRound(CType(rasporYM, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 495)
+            graphicsObj.DrawString("(" & nasRound(CType(outerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 495)
 
             e.Graphics.DrawLine(extensionPen, 412, 505, 362, 505) 'удвоенные значения
             e.Graphics.DrawLine(extensionPen, 412, 638, 362, 638)
@@ -518,60 +523,59 @@ Partial Public Class Form2
             graphicsObj.DrawString("(" & Str(file(20)) & ")", drawFont, Brushes.Black, 355, 40)
             graphicsObj.DrawString("(" & Str(file(21)) & ")", drawFont, Brushes.Black, 355, 700)
             graphicsObj.DrawString("(" & Str(file(22)) & ")", drawFont, Brushes.Black, 675, 700)
-            graphicsObj.DrawString(SecMin(Uh2), drawFont, Brushes.Black, 305, 550)
-            graphicsObj.DrawString(SecMin(Skx25), drawFont, Brushes.Black, 525, 10)
-            graphicsObj.DrawString(nasRound(Skx25 * boryY1, 10), drawFont3, Brushes.Black, 535, 95)
+            graphicsObj.DrawString(SecMin(downwindTime), drawFont, Brushes.Black, 305, 550)
+            graphicsObj.DrawString(SecMin(crosswindTime), drawFont, Brushes.Black, 525, 10)
+            graphicsObj.DrawString(nasRound(crosswindTime * crosswindGroundSpeed, 10), drawFont3, Brushes.Black, 535, 95)
             e.Graphics.DrawLine(patternPen, 712, 430, 597, 430)
             e.Graphics.DrawLine(patternPen, 527, 430, 462, 430)
             e.Graphics.DrawArc(patternPen, 412, 430, 100, 100, -180, 90)
-            graphicsObj.DrawString(Ugol(CType((Bsvet7 - XrQ1), Short)), drawFont, Brushes.Red, 532, 60)
-            graphicsObj.DrawString(Ugol(CType((Bsvet5 + XrQ1), Short)), drawFont, Brushes.Red, 532, 410)
-            'графики 1 линия ОК
-            Dim H1, Sh1 As Integer
-            H1 = CType((file(7) - z4) / m003, Integer)
-            Sh1 = CType(L1 * (H1 + zaryadka) / boryS, Integer)
-            H1 = H1 - Sh1
-            graphicsObj.DrawString(SecMin(H1), drawFont, Brushes.Black, 525, 375)
+            graphicsObj.DrawString(Ugol(CType((heading270 - crosswindDrift), Short)), drawFont, Brushes.Red, 532, 60)
+            graphicsObj.DrawString(Ugol(CType((heading90 + crosswindDrift), Short)), drawFont, Brushes.Red, 532, 410)
+            Dim baseTime, baseTimeShift As Integer
+            baseTime = CType((file(7) - turn2Radius) / turn2Speed, Integer)
+            baseTimeShift = CType(windAcross * (baseTime + turn2Time) / turn2GroundSpeed, Integer)
+            baseTime = baseTime - baseTimeShift
+            graphicsObj.DrawString(SecMin(baseTime), drawFont, Brushes.Black, 525, 375)
             ' This uses the same frame as the other layout, so (-185, 25) lands near (420, 600),
             ' below the centre instead of above it.
             graphicsObj.TranslateTransform(395, 415)
             graphicsObj.RotateTransform(270)
-            graphicsObj.DrawString(Ugol(CType((Bsvet8 - ty), Short)), drawFont, Brushes.Red, 0, 0)
-            graphicsObj.DrawString(nasRound((Bor2 - Sr3), 10), drawFont3, Brushes.Black, -185, 25)
+            graphicsObj.DrawString(Ugol(CType((heading180 - downwindDrift), Short)), drawFont, Brushes.Red, 0, 0)
+            graphicsObj.DrawString(nasRound((downwindLength - downwindShift), 10), drawFont3, Brushes.Black, -185, 25)
             graphicsObj.RotateTransform(90)
-            graphicsObj.DrawString(Ugol(CType((Bsvet5 + XrQ1), Short)), drawFont, Brushes.Red, 133, 254)
-            Dim NepadGorX1, SN1Y As Integer
+            graphicsObj.DrawString(Ugol(CType((heading90 + crosswindDrift), Short)), drawFont, Brushes.Red, 133, 254)
+            Dim originX, originY As Integer
             Dim Sx1, Sx2, Sx3, Sx4, Sx5, Sx6, Sx7, Sx8, Sx9 As Integer
             Dim Sy1, Sy2, Sy3, Sy4, Sy5, Sy6 As Integer
             Dim tochka1, tochka2, tochka3, tochka4, tochka5, tochka6, tochka7, tochka8, tochka9 As Integer
             ' In this layout x is measured as file(41) minus file(8), and the runway offsets come
             ' from file(5) and file(6) instead of file(2) and file(3).
-            NepadGorX1 = CType(file(41) - file(8), Integer)
-            SN1Y = CType(file(9), Integer)
-            Sx1 = CType(NepadGorX1 + file(5), Integer)
-            Sy1 = CType(SN1Y + file(7), Integer)
-            tochka1 = Ugol(CType(rr6i + (nexin * Atan((Sy1) / (Sx1))), Short))
-            Sx2 = CType(NepadGorX1 + file(5) + Rr1x1, Integer)
-            Sy2 = CType(SN1Y + file(7), Integer)
-            tochka2 = Ugol(CType(rr6i + (nexin * Atan((Sy2) / (Sx2))), Short))
-            Sx3 = CType(NepadGorX1 + file(5) + Rr1x1 + Z5, Integer)
-            Sy3 = CType(SN1Y + file(7) - Z5, Integer)
-            tochka3 = Ugol(CType(rr6i + (nexin * Atan((Sy3) / (Sx3))), Short))
-            Sx4 = CType(NepadGorX1 + file(5) + Rr1x1 + Z5, Integer)
-            Sy4 = SN1Y + Z5
-            tochka4 = Ugol(CType(rr6i + (nexin * Atan((Sy4) / (Sx4))), Short))
-            Sx5 = CType(NepadGorX1 + file(5) + Rr1x1, Integer)
-            Sy5 = SN1Y
-            tochka5 = Ugol(CType(rr6i + (nexin * Atan((Sy5) / (Sx5))), Short))
-            Sx6 = CType(NepadGorX1 + Rr1x1 / 2 + file(5), Integer)
-            Sy6 = SN1Y
-            tochka6 = Ugol(CType(rr6i + (nexin * Atan((Sy6) / (Sx6))), Short))
-            Sx7 = CType(NepadGorX1 + file(5), Integer)
-            tochka7 = Ugol(CType(rr6i + (nexin * Atan((Sy6) / (Sx7))), Short))
-            Sx8 = CType(NepadGorX1 + (file(5) - file(6)) / 2, Integer)
-            tochka8 = Ugol(CType(rr6i + (nexin * Atan((Sy6) / (Sx8))), Short))
-            Sx9 = CType(NepadGorX1 + file(6), Integer)
-            tochka9 = Ugol(CType(rr6i + (nexin * Atan((Sy6) / (Sx9))), Short))
+            originX = CType(file(41) - file(8), Integer)
+            originY = CType(file(9), Integer)
+            Sx1 = CType(originX + file(5), Integer)
+            Sy1 = CType(originY + file(7), Integer)
+            tochka1 = Ugol(CType(heading + (degPerRad * Atan((Sy1) / (Sx1))), Short))
+            Sx2 = CType(originX + file(5) + downwindDistance, Integer)
+            Sy2 = CType(originY + file(7), Integer)
+            tochka2 = Ugol(CType(heading + (degPerRad * Atan((Sy2) / (Sx2))), Short))
+            Sx3 = CType(originX + file(5) + downwindDistance + turn3Radius, Integer)
+            Sy3 = CType(originY + file(7) - turn3Radius, Integer)
+            tochka3 = Ugol(CType(heading + (degPerRad * Atan((Sy3) / (Sx3))), Short))
+            Sx4 = CType(originX + file(5) + downwindDistance + turn3Radius, Integer)
+            Sy4 = originY + turn3Radius
+            tochka4 = Ugol(CType(heading + (degPerRad * Atan((Sy4) / (Sx4))), Short))
+            Sx5 = CType(originX + file(5) + downwindDistance, Integer)
+            Sy5 = originY
+            tochka5 = Ugol(CType(heading + (degPerRad * Atan((Sy5) / (Sx5))), Short))
+            Sx6 = CType(originX + downwindDistance / 2 + file(5), Integer)
+            Sy6 = originY
+            tochka6 = Ugol(CType(heading + (degPerRad * Atan((Sy6) / (Sx6))), Short))
+            Sx7 = CType(originX + file(5), Integer)
+            tochka7 = Ugol(CType(heading + (degPerRad * Atan((Sy6) / (Sx7))), Short))
+            Sx8 = CType(originX + (file(5) - file(6)) / 2, Integer)
+            tochka8 = Ugol(CType(heading + (degPerRad * Atan((Sy6) / (Sx8))), Short))
+            Sx9 = CType(originX + file(6), Integer)
+            tochka9 = Ugol(CType(heading + (degPerRad * Atan((Sy6) / (Sx9))), Short))
             If Form1.CheckBox1.Checked = True Then
                 graphicsObj.ResetTransform()
                 e.Graphics.FillEllipse(brush2, 405, 498, 14, 14)
