@@ -58,9 +58,9 @@ Partial Public Class Form2
         Else
             runwayAbove = False
         End If
-        Dim brush As New SolidBrush(Color.Red)
-        Dim brush1 As New SolidBrush(Color.Black)
-        Dim brush2 As New SolidBrush(Color.SteelBlue)
+        Dim redBrush As New SolidBrush(Color.Red)
+        Dim blackBrush As New SolidBrush(Color.Black)
+        Dim pointBrush As New SolidBrush(Color.SteelBlue)
         Dim drawFont As Font = New Font("Arial", 24, FontStyle.Bold)
         Dim drawFont2 As Font = New Font("Arial", 18, FontStyle.Bold)
         Dim drawFont3 As Font = New Font("Arial", 14, FontStyle.Bold)
@@ -359,14 +359,14 @@ Partial Public Class Form2
         ' and the labels and reference points placed to match.
         If runwayAbove = False Then  ' миниатюра-картинка шнифтик
             e.Graphics.DrawRectangle(Pens.Red, 703, 450, 18, 130)
-            e.Graphics.FillRectangle(brush, 703, 450, 18, 130)
+            e.Graphics.FillRectangle(redBrush, 703, 450, 18, 130)
             Dim Points1() As Point = {New Point(712, 355), New Point(697, 380), New Point(727, 380)}
             e.Graphics.DrawPolygon(patternPen, Points1)
-            e.Graphics.FillPolygon(brush1, Points1)
+            e.Graphics.FillPolygon(blackBrush, Points1)
             graphicsObj.DrawString("(" & nasRound(CType(innerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 355)
             Dim Points2() As Point = {New Point(712, 255), New Point(727, 280), New Point(697, 280)}
             e.Graphics.DrawPolygon(patternPen, Points2)
-            e.Graphics.FillPolygon(brush1, Points2)
+            e.Graphics.FillPolygon(blackBrush, Points2)
             graphicsObj.DrawString("(" & nasRound(CType(outerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 255)
             e.Graphics.DrawLine(extensionPen, 412, 130, 362, 130)
             e.Graphics.DrawLine(extensionPen, 412, 255, 362, 255)
@@ -453,24 +453,24 @@ Partial Public Class Form2
                 ' The markers use plain form coordinates, so the translation left from the rotated
                 ' labels is cleared first.
                 graphicsObj.ResetTransform()
-                e.Graphics.FillEllipse(brush2, 405, 248, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 405, 248, 14, 14)
                 graphicsObj.DrawString(tochka1 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 420, 253)
-                e.Graphics.FillEllipse(brush2, 405, 123, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 405, 123, 14, 14)
                 graphicsObj.DrawString(tochka2 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 420, 110)
-                e.Graphics.FillEllipse(brush2, 455, 73, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 455, 73, 14, 14)
                 graphicsObj.DrawString(tochka3 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 455, 43)
 
-                e.Graphics.FillEllipse(brush2, 655, 73, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 655, 73, 14, 14)
                 graphicsObj.DrawString(tochka4 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 625, 43) 'альфа4
-                e.Graphics.FillEllipse(brush2, 705, 123, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 123, 14, 14)
                 graphicsObj.DrawString(tochka5 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 725, 123)
-                e.Graphics.FillEllipse(brush2, 705, 195, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 195, 14, 14)
                 graphicsObj.DrawString(tochka6 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 725, 195)  'альфа6
-                e.Graphics.FillEllipse(brush2, 705, 267, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 267, 14, 14)
                 graphicsObj.DrawString(tochka7 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 645, 260)  'альфа7
-                e.Graphics.FillEllipse(brush2, 705, 317, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 317, 14, 14)
                 graphicsObj.DrawString(tochka8 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 725, 317) 'альфа5
-                e.Graphics.FillEllipse(brush2, 705, 367, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 367, 14, 14)
                 graphicsObj.DrawString(tochka9 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 645, 382) 'альфа8
             End If
             Dim myPath As GraphicsPath = New GraphicsPath
@@ -492,16 +492,16 @@ Partial Public Class Form2
             e.Graphics.DrawPath(windPen, myPath)
         Else   ' КАРТИНКА право 1я полоса
             e.Graphics.DrawRectangle(Pens.Red, 703, 188, 18, 130)
-            e.Graphics.FillRectangle(brush, 703, 188, 18, 130)
+            e.Graphics.FillRectangle(redBrush, 703, 188, 18, 130)
             Dim Points1() As Point = {New Point(712, 405), New Point(727, 430), New Point(697, 430)}
             e.Graphics.DrawPolygon(patternPen, Points1)
-            e.Graphics.FillPolygon(brush1, Points1)
+            e.Graphics.FillPolygon(blackBrush, Points1)
             graphicsObj.DrawString("(" & nasRound(CType(innerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 395)
 
             'выбор азимута
             Dim Points2() As Point = {New Point(712, 505), New Point(697, 530), New Point(727, 530)}
             e.Graphics.DrawPolygon(patternPen, Points2)
-            e.Graphics.FillPolygon(brush1, Points2)
+            e.Graphics.FillPolygon(blackBrush, Points2)
             graphicsObj.DrawString("(" & nasRound(CType(outerMarkerHeight, Double), 5) & ")", drawFont, System.Drawing.Brushes.Red, 735, 495)
 
             e.Graphics.DrawLine(extensionPen, 412, 505, 362, 505) 'удвоенные значения
@@ -578,24 +578,24 @@ Partial Public Class Form2
             tochka9 = Ugol(CType(heading + (degPerRad * Atan((Sy6) / (Sx9))), Short))
             If Form1.CheckBox1.Checked = True Then
                 graphicsObj.ResetTransform()
-                e.Graphics.FillEllipse(brush2, 405, 498, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 405, 498, 14, 14)
                 graphicsObj.DrawString(tochka1 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 420, 505)
 
-                e.Graphics.FillEllipse(brush2, 405, 631, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 405, 631, 14, 14)
                 graphicsObj.DrawString(tochka2 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 420, 638)
-                e.Graphics.FillEllipse(brush2, 455, 681, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 455, 681, 14, 14)
                 graphicsObj.DrawString(tochka3 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 455, 700)
-                e.Graphics.FillEllipse(brush2, 655, 681, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 655, 681, 14, 14)
                 graphicsObj.DrawString(tochka4 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 625, 700)
-                e.Graphics.FillEllipse(brush2, 705, 631, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 631, 14, 14)
                 graphicsObj.DrawString(tochka5 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 725, 631)
-                e.Graphics.FillEllipse(brush2, 705, 581, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 581, 14, 14)
                 graphicsObj.DrawString(tochka6 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 725, 581)
-                e.Graphics.FillEllipse(brush2, 705, 517, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 517, 14, 14)
                 graphicsObj.DrawString(tochka7 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 645, 510)
-                e.Graphics.FillEllipse(brush2, 705, 467, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 467, 14, 14)
                 graphicsObj.DrawString(tochka8 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 725, 467)
-                e.Graphics.FillEllipse(brush2, 705, 417, 14, 14)
+                e.Graphics.FillEllipse(pointBrush, 705, 417, 14, 14)
                 graphicsObj.DrawString(tochka9 & Chr(176), drawFont2, System.Drawing.Brushes.SteelBlue, 645, 400)
             End If
             Dim myPath As GraphicsPath = New GraphicsPath
